@@ -138,6 +138,7 @@ Public Class frmBayInformation
                 BayInfo.BayProductFieldID = strField
                 BayInfo.BayProductGrowerID = strGrower
                 BayInfo.BayProductLabelName = strLabelFormat
+                BayInfo.BayProductVendorID = g_strDefaultVendorID
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Catch ex As Exception
                 clsMethods.ShowMessage(ex.Message, "Error", False)

@@ -330,7 +330,7 @@ Public Class frmMain
         End Using
     End Sub
 
-    Private Sub btnExit_Click(sender As Object, e As EventArgs) Handles btnExit.Click
+    Private Sub btnExit_Click(sender As Object, e As EventArgs) Handles btnExit.Click, ExitToolStripMenuItem.Click
         Dim msgRes As System.Windows.Forms.DialogResult = clsMethods.ShowMessage("Are you sure you want to exit it?", "Exit Application", True)
         If msgRes = Windows.Forms.DialogResult.Yes Then
             Application.Exit()
