@@ -470,13 +470,14 @@ Partial Class ucGraderPrinter
         '
         'ucGraderPrinter
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Controls.Add(Me.grpRightBay)
         Me.Controls.Add(Me.grpLeftBay)
         Me.Controls.Add(Me.lblPrinterIPAddress)
         Me.Controls.Add(Me.lblPrinterNo)
+        Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Margin = New System.Windows.Forms.Padding(0)
         Me.Name = "ucGraderPrinter"
         Me.Size = New System.Drawing.Size(468, 290)
