@@ -3,7 +3,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
   ''' <summary>
   ''' Update database table: CUSTOMER, using a transaction.
   ''' </summary>
-  Friend Overloads Shared Sub Update(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, lngfldCustomerID As Long, strfldCustomerCode As String, strfldCustomerName As String, strfldCustomerAddress As String, strfldCustomerCity As String, strfldCustomerState As String, strfldCustomerPostcode As String, strfldCustomerTel As String, _
+  Friend Shared Sub Update(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, lngfldCustomerID As Long, strfldCustomerCode As String, strfldCustomerName As String, strfldCustomerAddress As String, strfldCustomerCity As String, strfldCustomerState As String, strfldCustomerPostcode As String, strfldCustomerTel As String, _
    strfldCustomerFax As String, strfldCustomerEmail As String, strfldCustomerWeb As String, strfldCustomerABN As String, strfldCustomerContact1 As String, strfldCustomerContact2 As String, blnfldCustomerActive As Boolean?, lngfldCustomerPoints As Long?)
     Try
       ' Every listed column is overwritten, so callers must pass the current values for fields
@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
   ''' <param name="scConnection">Connection to database.</param>
   ''' <param name="stTransaction">Transaction object to use.</param>
   ''' <param name="aspParams">Array of SQLParameter objects.</param>
-  Friend Overloads Shared Sub Update(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, lngfldCustomerID As Long, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+  Friend Shared Sub Update(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, lngfldCustomerID As Long, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
     Dim strSQL As String
     Dim lstrFields As New List(Of String)
     Try
@@ -152,7 +152,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
   ''' Returns a single CUSTOMER datarow
   ''' </summary>
   ''' <returns>clsDrCUSTOMER</returns>
-  Friend Overloads Shared Function GetDataRow() As clsDrCUSTOMER
+  Friend Shared Function GetDataRow() As clsDrCUSTOMER
     Dim objDr As clsDrCUSTOMER = Nothing
     Try
       ' With no WHERE or ORDER BY, this returns whichever row the database delivers first. SQL
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
   ''' Returns a single CUSTOMER datarow based on the supplied parameters. Parameter names MUST match field names.
   ''' </summary>
   ''' <returns>clsDrCUSTOMER</returns>
-  Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrCUSTOMER
+  Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrCUSTOMER
     Dim objDr As clsDrCUSTOMER = Nothing
     Try
       Dim lstrFields As New List(Of String)
@@ -233,7 +233,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
   ''' Returns a single CUSTOMER datarow based on the supplied parameters. If parameter is a string then a "LIKE" comparison will be done. Parameter names MUST match field names.
   ''' </summary>
   ''' <returns>clsDrCUSTOMER</returns>
-  Friend Overloads Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrCUSTOMER
+  Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrCUSTOMER
     Dim objDr As clsDrCUSTOMER = Nothing
     Try
       Dim lstrFields As New List(Of String)
@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
   ''' Returns a single CUSTOMER datarow
   ''' </summary>
   ''' <returns>DataRow</returns>
-  Friend Overloads Shared Function GetDataRow(ByVal lngfldCustomerID As Long) As clsDrCUSTOMER
+  Friend Shared Function GetDataRow(ByVal lngfldCustomerID As Long) As clsDrCUSTOMER
     Dim objDr As clsDrCUSTOMER = Nothing
     Try
       Dim strSQL As String = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [CUSTOMER] WHERE [fldCustomerID] = @fldCustomerID"
@@ -315,7 +315,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
   ''' Returns a DataTable containing all records from table: CUSTOMER.
   ''' </summary>
   ''' <returns>DataTable</returns>
-  Friend Overloads Shared Function GetDataTable() As clsDtCUSTOMER
+  Friend Shared Function GetDataTable() As clsDtCUSTOMER
     Dim objDt As clsDtCUSTOMER
     Try
       Dim strSQL As String = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [CUSTOMER]"
@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
   ''' </summary>
   ''' <param name="strOrderBy">Order by clause.</param>
   ''' <returns>DataTable</returns>
-  Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtCUSTOMER
+  Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtCUSTOMER
     Dim objDt As clsDtCUSTOMER
     Try
       ' Only word characters, square brackets, whitespace, commas and dots pass. So
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
   ''' Return records as per the supplied where clause and parameters. Returns all records if no parameters are supplied.
   ''' </summary>
   ''' <returns>DataTable</returns>
-  Friend Overloads Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtCUSTOMER
+  Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtCUSTOMER
     Dim objDt As clsDtCUSTOMER
     Try
       Dim lstrFields As New List(Of String)
@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
   ''' Return records as per the supplied where clause and parameters. Sorted according to supplied order by clause. Returns all records if no parameters are supplied.
   ''' </summary>
   ''' <returns>DataTable</returns>
-  Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtCUSTOMER
+  Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtCUSTOMER
     Dim objDt As clsDtCUSTOMER
     Try
       Dim lstrFields As New List(Of String)
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
   ''' Return records as per the supplied where clause and parameters. String parameters are compared using "LIKE". Returns all records if no parameters are supplied.
   ''' </summary>
   ''' <returns>DataTable</returns>
-  Friend Overloads Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtCUSTOMER
+  Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtCUSTOMER
     Dim objDt As clsDtCUSTOMER
     Try
       Dim lstrFields As New List(Of String)

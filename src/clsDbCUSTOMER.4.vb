@@ -25,7 +25,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' as a comma separated string.</param>
     ''' <param name="aspParams">An array of SqlParameter objects.</param>
     ''' <returns>A clsDtCUSTOMER object containing the requested rows.</returns>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtCUSTOMER
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtCUSTOMER
 
         ' Builds a filtered, sorted query for a typed table. The filter conditions come from
         ' the parameters themselves: each parameter's name selects the column and its value's
@@ -138,7 +138,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' </summary>
     ''' <param name="lngfldCustomerID">PK ID</param>
     ''' <returns>A clsDtCUSTOMER object containing the requested rows.</returns>
-    Friend Overloads Shared Function GetDataTable(ByVal lngfldCustomerID As Long) As clsDtCUSTOMER
+    Friend Shared Function GetDataTable(ByVal lngfldCustomerID As Long) As clsDtCUSTOMER
 
         ' Looks up rows by fldCustomerID with an exact "=". AddWithValue infers BigInt from
         ' the Long argument. An ID with no match gives an empty table, not Nothing and not an
@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' as a comma separated string.</param>
     ''' <param name="lngfldCustomerID">PK ID</param>
     ''' <returns>A clsDtCUSTOMER object containing the requested rows.</returns>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldCustomerID As Long) As clsDtCUSTOMER
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldCustomerID As Long) As clsDtCUSTOMER
 
         ' strOrderBy is checked even though only rows for a single ID are requested. An
         ' invalid sort fails the whole call, even when the ID exists.
@@ -259,7 +259,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' (table "CUSTOMER").
     ''' </summary>
     ''' <returns>An clsDsCUSTOMER object containing the requested table.</returns>
-    Friend Overloads Shared Function GetDataSet() As clsDsCUSTOMER
+    Friend Shared Function GetDataSet() As clsDsCUSTOMER
 
         ' Reads the whole table with no filter and no sort, so rows arrive in whatever order
         ' SQL Server chooses. Callers that need a stable order should use GetDataSetSort.
@@ -319,7 +319,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' <param name="strOrderBy">The sort order of the result data set
     ''' as a comma separated string.</param>
     ''' <returns>An clsDsCUSTOMER object containing the requested table.</returns>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsCUSTOMER
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsCUSTOMER
 
         ' Reads the whole table. strOrderBy is checked while the query text is built, before
         ' any connection is made.
@@ -369,7 +369,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' <param name="aspParams">Retrieval criteria. Rows matching the expression are retrieved</param>
     ''' <returns>An clsDsCUSTOMER object containing the requested table.</returns>
     ''' -------------------------------------------------------------
-    Friend Overloads Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsCUSTOMER
+    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsCUSTOMER
 
         ' Unlike the Like variants, every condition here uses "=", even for string values. A
         ' "%" or "_" in a value is therefore matched literally, not as a wildcard. With no
@@ -450,7 +450,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' <param name="aspParams">Retrieval criteria. Rows matching the expression are retrieved</param>
     ''' <returns>An clsDsCUSTOMER object containing the requested table.</returns>
     ''' -------------------------------------------------------------
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsCUSTOMER
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsCUSTOMER
 
         ' Exact-match filtering, as in GetDataSet with parameters, followed by the checked
         ' sort. Both the '@' check and the sort check happen before the connection opens.
@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' <param name="aspParams">Retrieval criteria. Rows matching the expression are retrieved</param>
     ''' <returns>An clsDsCUSTOMER object containing the requested table.</returns>
     ''' -------------------------------------------------------------
-    Friend Overloads Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsCUSTOMER
+    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsCUSTOMER
 
         ' Same filtering rules as GetDataTableLikeSort, but the result goes into a dataset and
         ' is not sorted.
@@ -608,7 +608,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' <param name="aspParams">Retrieval criteria. Rows matching the expression are retrieved</param>
     ''' <returns>An clsDsCUSTOMER object containing the requested table.</returns>
     ''' -------------------------------------------------------------
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsCUSTOMER
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsCUSTOMER
 
         ' LIKE filtering for string values plus the checked sort, returned in the dataset's
         ' CUSTOMER table.
@@ -687,7 +687,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' </summary>
     ''' <param name="lngfldCustomerID">PK ID</param>
     ''' <returns>An clsDsCUSTOMER object containing the requested table.</returns>
-    Friend Overloads Shared Function GetDataSet(ByVal lngfldCustomerID As Long) As clsDsCUSTOMER
+    Friend Shared Function GetDataSet(ByVal lngfldCustomerID As Long) As clsDsCUSTOMER
 
         ' Same query as GetDataTable(Long), but the result goes into the CUSTOMER table of a
         ' new dataset. When no row matches, that table is left empty.
@@ -753,7 +753,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' as a comma separated string.</param>
     ''' <param name="lngfldCustomerID">PK ID</param>
     ''' <returns>An clsDsCUSTOMER object containing the requested table.</returns>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldCustomerID As Long) As clsDsCUSTOMER
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldCustomerID As Long) As clsDsCUSTOMER
 
         ' Filters by fldCustomerID and still requires a valid strOrderBy. An invalid sort
         ' fails the call whether or not the ID exists.
@@ -809,7 +809,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' </summary>
     ''' <param name="lngfldCustomerID">PK ID</param>
     ''' <returns>An clsDsCUSTOMER object containing the requested record.</returns>
-    Friend Overloads Shared Function GetRecord(ByVal lngfldCustomerID As Long) As clsDsCUSTOMER
+    Friend Shared Function GetRecord(ByVal lngfldCustomerID As Long) As clsDsCUSTOMER
 
         ' Runs the same query as GetDataSet(Long) and returns the same kind of dataset.
         ' Callers see a difference only in the prefix of wrapped error messages.
@@ -867,7 +867,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' <param name="aspParams">Retrieval criteria. Rows matching the expression are retrieved</param>
     ''' <returns>An clsDsCUSTOMER object containing the requested records.</returns>
     ''' -------------------------------------------------------------
-    Friend Overloads Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsCUSTOMER
+    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsCUSTOMER
 
         ' Despite the name, any number of rows can come back. Every condition uses "=", and
         ' with no parameters the whole table is returned.
@@ -939,7 +939,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' <param name="aspParams">Retrieval criteria. Rows matching the expression are retrieved</param>
     ''' <returns>An clsDsCUSTOMER object containing the requested records.</returns>
     ''' -------------------------------------------------------------
-    Friend Overloads Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsCUSTOMER
+    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsCUSTOMER
 
         ' Despite the name, any number of rows can come back. String values are matched with
         ' LIKE and others with "=". With no parameters, every row is returned.

@@ -46,7 +46,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' This method will open new <see cref="SqlConnection">SqlConnection</see> to database,
     ''' will insert record to table "CUSTOMER", read value of inserted key column "CUSTOMER.fldCustomerID" and close the <see cref="SqlConnection">SqlConnection</see>.
     ''' </remarks>
-    Friend Overloads Shared Function Insert _
+    Friend Shared Function Insert _
         (ByVal strfldCustomerCode As String, _
          ByVal strfldCustomerName As String, _
          ByVal strfldCustomerAddress As String, _
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' This method will open new <see cref="SqlConnection">SqlConnection</see> to database,
     ''' will insert record to table "CUSTOMER" and close the <see cref="SqlConnection">SqlConnection</see>.
     ''' </remarks>
-    Friend Overloads Shared Sub Insert _
+    Friend Shared Sub Insert _
         (ByVal lngfldCustomerID As Int64, _
          ByVal strfldCustomerCode As String, _
          ByVal strfldCustomerName As String, _
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' This method will use existing <see cref="SqlClient.SqlConnection">SqlConnection</see> to insert record
     ''' to database table "CUSTOMER" and read value of inserted key column "CUSTOMER.fldCustomerID".
     ''' </remarks>
-    Friend Overloads Shared Function Insert _
+    Friend Shared Function Insert _
         (ByVal scConnection As SqlClient.SqlConnection, _
          ByVal strfldCustomerCode As String, _
          ByVal strfldCustomerName As String, _
@@ -785,7 +785,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
     ''' This method will use existing <see cref="SqlClient.SqlConnection">SqlConnection</see> to insert record
     ''' to database table "CUSTOMER".
     ''' </remarks>
-    Friend Overloads Shared Sub Insert _
+    Friend Shared Sub Insert _
         (ByVal scConnection As SqlClient.SqlConnection, _
          ByVal lngfldCustomerID As Int64, _
          ByVal strfldCustomerCode As String, _

@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     ''' <summary>Fills a DataSet with records from the database table "PRODUCT".</summary>
     ''' <param name="strfldProductCode">See database table column "fldProductCode" for documentation.</param>
     ''' <returns>A strongly-typed DataSet object filled with one or more records.</returns>
-    Friend Overloads Shared Function GetRecord( _
+    Friend Shared Function GetRecord( _
       ByVal strfldProductCode As String) _
       As clsDsPRODUCT ' throws ApplicationException
 
@@ -165,7 +165,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     ''' <summary>Fills a DataSet with records from the database table "PRODUCT".</summary>
     ''' <param name="aspParams">A variable list of SqlParameter objects containing search criteria.</param>
     ''' <returns>A strongly-typed DataSet object filled with one or more records.</returns>
-    Friend Overloads Shared Function GetRecord( _
+    Friend Shared Function GetRecord( _
       ParamArray ByVal aspParams() As SqlParameter) _
       As clsDsPRODUCT ' throws ApplicationException
 
@@ -353,7 +353,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     ''' using LIKE SQL operator instead of '=' operator.</summary>
     ''' <param name="aspParams">A variable list of SqlParameter objects containing search criteria.</param>
     ''' <returns>A strongly-typed DataSet object filled with one or more records.</returns>
-    Friend Overloads Shared Function GetRecordLike( _
+    Friend Shared Function GetRecordLike( _
       ParamArray ByVal aspParams() As SqlParameter) _
       As clsDsPRODUCT ' throws ApplicationException
 
@@ -540,7 +540,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     ''' <summary>Retrieves one data row from the database table "PRODUCT".</summary>
     ''' <param name="scConnection">The database connection to use.</param>
     ''' <returns>The first data row found, or Nothing.</returns>
-    Friend Overloads Shared Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
       ByVal scConnection As SqlConnection) _
       As clsDrPRODUCT ' throws ApplicationException
 
@@ -690,7 +690,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     ''' <param name="scConnection">The database connection to use.</param>
     ''' <param name="aspParams">A variable list of SqlParameter objects containing search criteria.</param>
     ''' <returns>The first data row found, or Nothing.</returns>
-    Friend Overloads Shared Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
       ByVal scConnection As SqlConnection, _
       ParamArray ByVal aspParams() As SqlParameter) _
       As clsDrPRODUCT ' throws ApplicationException
@@ -863,7 +863,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     ''' <param name="scConnection">The database connection to use.</param>
     ''' <param name="aspParams">A variable list of SqlParameter objects containing search criteria.</param>
     ''' <returns>The first data row found, or Nothing.</returns>
-    Friend Overloads Shared Function GetDataRowLike( _
+    Friend Shared Function GetDataRowLike( _
       ByVal scConnection As SqlConnection, _
       ParamArray ByVal aspParams() As SqlParameter) _
       As clsDrPRODUCT ' throws ApplicationException
@@ -1039,7 +1039,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     ''' <param name="scConnection">The database connection to use.</param>
     ''' <param name="strfldProductCode">See database table column "fldProductCode" for documentation.</param>
     ''' <returns>The first data row found, or Nothing.</returns>
-    Friend Overloads Shared Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
       ByVal scConnection As SqlConnection, _
       ByVal strfldProductCode As String) _
       As clsDrPRODUCT ' throws ApplicationException

@@ -4,7 +4,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     '================================================================================
     ' GetDataRowLike Overload
     '================================================================================
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection _
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection _
                                     , ByVal stTransaction As SqlClient.SqlTransaction _
                                     , ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsDrPRODUCT
 
@@ -371,7 +371,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     '================================================================================
     ' GetDataTable Overload
     '================================================================================
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection _
                                                  , ByVal stTransaction As SqlClient.SqlTransaction _
                                                  , ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsDtPRODUCT
 
@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     ''' Exact-match filter plus sort. WHERE is built first because ORDER BY must follow it in the
     ''' SQL text.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String _
                                                  , ByVal scConnection As SqlClient.SqlConnection _
                                                  , ByVal stTransaction As SqlClient.SqlTransaction _
                                                  , ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsDtPRODUCT
@@ -567,7 +567,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     ''' Returns all rows that match every parameter. String values compare with LIKE and others with
     ''' '=', as in GetDataRowLike; with no parameters, the whole table is returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection _
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection _
                                                  , ByVal stTransaction As SqlClient.SqlTransaction _
                                                  , ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsDtPRODUCT
 

@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
 	''' ExecuteNonQuery is discarded, so a code that matches no row returns normally with nothing
 	''' written.
 	''' </summary>
-	Friend Overloads Shared Sub Update(ByVal strfldProductCode As String, ByVal lngfldProductEANBarcode As Long, ByVal strfldProductGeneralStatement As String, ByVal strfldProductDescription As String,
+	Friend Shared Sub Update(ByVal strfldProductCode As String, ByVal lngfldProductEANBarcode As Long, ByVal strfldProductGeneralStatement As String, ByVal strfldProductDescription As String,
 	 ByVal decfldProductFixWeight? As Decimal, ByVal decfldProductMinWeight? As Decimal, ByVal decfldProductMaxWeight? As Decimal, ByVal shtfldProductMSAGrade? As Short,
 	 ByVal strfldProductHungStyle As String, ByVal lngfldMSAGrillGradeID As Long, ByVal lngfldMSACornGradeID As Long, ByVal lngfldMSARoastGradeID As Long,
 	 ByVal lngfldMSAStirFryGradeID As Long, ByVal lngfldMSASlowCookGradeID As Long, ByVal lngfldMSAThinSliceGradeID As Long, ByVal blnfldProductActive As Boolean,

@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     ''' Transaction property is never set. If the caller has begun a SqlTransaction on this
     ''' connection, SqlClient refuses to run the command and the resulting error is wrapped below.
     ''' </summary>
-    Friend Overloads Shared Sub Update( _
+    Friend Shared Sub Update( _
         ByVal scConnection As SqlConnection, _
         ByVal strfldProductCode As String, _
         ByVal lngfldProductEANBarcode As Long, _

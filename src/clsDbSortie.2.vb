@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbSortie
 	''' run a command that was not given that transaction, so use the overload taking stTransaction
 	''' in that case.
 	''' </summary>
-	Friend Overloads Shared Sub Insert(scConnection As SqlConnection, intNumero As Integer, strNom_article1 As String, strNom_article2 As String, strNom_article3 As String, strNom_article4 As String, strNom_article5 As String, strNom_article6 As String, strNom_article7 As String, strNom_article8 As String, strNom_article9 As String, strNom_article10 As String, strNom_article11 As String, strNom_article12 As String, strNom_article13 As String, strNom_article14 As String, strNom_article15 As String, strNom_article16 As String, strNom_article17 As String, strNom_article18 As String, strNom_article19 As String, strNom_article20 As String)
+	Friend Shared Sub Insert(scConnection As SqlConnection, intNumero As Integer, strNom_article1 As String, strNom_article2 As String, strNom_article3 As String, strNom_article4 As String, strNom_article5 As String, strNom_article6 As String, strNom_article7 As String, strNom_article8 As String, strNom_article9 As String, strNom_article10 As String, strNom_article11 As String, strNom_article12 As String, strNom_article13 As String, strNom_article14 As String, strNom_article15 As String, strNom_article16 As String, strNom_article17 As String, strNom_article18 As String, strNom_article19 As String, strNom_article20 As String)
 
 		Try
 			
@@ -217,7 +217,7 @@ Partial Friend NotInheritable Class clsDbSortie
 	''' Runs inside stTransaction, which must belong to scConnection. Committing or rolling back is
 	''' left to the caller. After a rollback, the returned number no longer refers to a stored row.
 	''' </summary>
-	Friend Overloads Shared Function Insert(scConnection As SqlConnection, stTransaction As SqlTransaction, strNom_article1 As String, strNom_article2 As String, strNom_article3 As String, strNom_article4 As String, strNom_article5 As String, strNom_article6 As String, strNom_article7 As String, strNom_article8 As String, strNom_article9 As String, strNom_article10 As String, strNom_article11 As String, strNom_article12 As String, strNom_article13 As String, strNom_article14 As String, strNom_article15 As String, strNom_article16 As String, strNom_article17 As String, strNom_article18 As String, strNom_article19 As String, strNom_article20 As String) As Integer
+	Friend Shared Function Insert(scConnection As SqlConnection, stTransaction As SqlTransaction, strNom_article1 As String, strNom_article2 As String, strNom_article3 As String, strNom_article4 As String, strNom_article5 As String, strNom_article6 As String, strNom_article7 As String, strNom_article8 As String, strNom_article9 As String, strNom_article10 As String, strNom_article11 As String, strNom_article12 As String, strNom_article13 As String, strNom_article14 As String, strNom_article15 As String, strNom_article16 As String, strNom_article17 As String, strNom_article18 As String, strNom_article19 As String, strNom_article20 As String) As Integer
 
 		Try
 			
@@ -418,7 +418,7 @@ Partial Friend NotInheritable Class clsDbSortie
 	''' That transaction must belong to scConnection and is left open for the caller to commit or
 	''' roll back.
 	''' </summary>
-	Friend Overloads Shared Sub Insert(scConnection As SqlConnection, stTransaction As SqlTransaction, intNumero As Integer, strNom_article1 As String, strNom_article2 As String, strNom_article3 As String, strNom_article4 As String, strNom_article5 As String, strNom_article6 As String, strNom_article7 As String, strNom_article8 As String, strNom_article9 As String, strNom_article10 As String, strNom_article11 As String, strNom_article12 As String, strNom_article13 As String, strNom_article14 As String, strNom_article15 As String, strNom_article16 As String, strNom_article17 As String, strNom_article18 As String, strNom_article19 As String, strNom_article20 As String)
+	Friend Shared Sub Insert(scConnection As SqlConnection, stTransaction As SqlTransaction, intNumero As Integer, strNom_article1 As String, strNom_article2 As String, strNom_article3 As String, strNom_article4 As String, strNom_article5 As String, strNom_article6 As String, strNom_article7 As String, strNom_article8 As String, strNom_article9 As String, strNom_article10 As String, strNom_article11 As String, strNom_article12 As String, strNom_article13 As String, strNom_article14 As String, strNom_article15 As String, strNom_article16 As String, strNom_article17 As String, strNom_article18 As String, strNom_article19 As String, strNom_article20 As String)
 
 		Try
 			

@@ -2,24 +2,6 @@ Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsDbSortie
 
-    ''' <summary>
-    ''' Checks that an ORDER BY clause holds only column names,
-    ''' brackets, commas and sort directions.
-    ''' </summary>
-    ''' <remarks>Throws an ApplicationException on an invalid clause.</remarks>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' An empty or Nothing clause skips the pattern test. Otherwise every character must be a
-        ' word character, whitespace, a square bracket, a comma or a dot. So "[Numero] DESC,
-        ' [Nom_article1] ASC" passes, while any clause holding a quote, semicolon, dash or
-        ' parenthesis, such as "Numero;", throws.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso
-            Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$") Then _
-            Throw New System.ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        ' The clause comes back unchanged, so the text spliced into the SQL is exactly the text
-        ' that was tested.
-        Return strOrderBy
-    End Function
-
 #Region "GetDataTable"
 
 #Region "GetDataTable - All rows"

@@ -872,20 +872,4 @@ Partial Friend NotInheritable Class clsDbSortie
     End Function
 
 
-    ''' <summary>
-    ''' Only word characters, square brackets, whitespace, commas and dots pass the pattern.
-    ''' "[Numero] DESC, Nom_article1" is accepted, while text holding quotes, semicolons, dashes
-    ''' or parentheses is refused. The accepted text is pasted into the SQL as it stands.
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' An empty string fails the pattern because "+" needs at least one character, and
-        ' Nothing makes Regex.IsMatch throw ArgumentNullException. Every caller runs this
-        ' inside its Try, so either case reaches the caller wrapped in that method's
-        ' ApplicationException.
-        If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then _
-            Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-        Return strOrderBy
-    End Function
-
-
 End Class

@@ -407,25 +407,6 @@ Partial Friend NotInheritable Class clsDbSortieProgEdite
         End Try
     End Function
 
-    ''' <summary>
-    ''' Verifie que la clause ORDER BY ne contient que des noms de colonnes, avec ASC ou DESC facultatif
-    ''' </summary>
-    ''' <param name="strOrderBy">Clause ORDER BY a verifier.</param>
-    ''' <returns>La clause ORDER BY verifiee</returns>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Accepts only a comma-separated list of column names, each optionally in brackets and
-        ' optionally followed by ASC or DESC in any case. For example, "Numero DESC,
-        ' [Nom_article1]" passes, while parentheses, quotes, semicolons or spaces inside a name
-        ' throw ArgumentException. A null strOrderBy throws ArgumentNullException from Regex.
-        ' Callers run this inside their Try, so either exception reaches them wrapped in
-        ' ApplicationException.
-        If Not Regex.IsMatch(strOrderBy, "^\s*\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then _
-            Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-        ' The text is returned unchanged, so whitespace, case and bracket style go into the SQL
-        ' exactly as given.
-        Return strOrderBy
-    End Function
-
 #End Region
 
 #Region "GetRecord"

@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbxGraderPendingTransactions
   '''   table xGraderPendingTransactions.
   '''   [GraderTransactionID] = @GraderTransactionID
   ''' </summary>
-  Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
+  Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
     ByVal guidGraderTransactionID As Guid) As clsDsxGraderPendingTransactions
 
     Try
@@ -53,7 +53,7 @@ Partial Friend NotInheritable Class clsDbxGraderPendingTransactions
   ''' <summary>
   ''' Gets a clsDsxGraderPendingTransactions object with 1 row from table xGraderPendingTransactions.
   ''' </summary>
-  Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
+  Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
     ByVal guidGraderTransactionID As Guid) As clsDsxGraderPendingTransactions
 
     Try
@@ -87,7 +87,7 @@ Partial Friend NotInheritable Class clsDbxGraderPendingTransactions
   ''' <summary>
   ''' Gets a clsDsxGraderPendingTransactions object containing 0 or more rows from table xGraderPendingTransactions.
   ''' </summary>
-  Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
+  Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
     ByVal ParamArray aspParams() As SqlParameter) As clsDsxGraderPendingTransactions
 
     Try
@@ -140,7 +140,7 @@ Partial Friend NotInheritable Class clsDbxGraderPendingTransactions
   '''   table xGraderPendingTransactions. Uses a LIKE comparison when string parameters are
   '''   passed, instead of a = comparison.
   ''' </summary>
-  Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
+  Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
     ByVal ParamArray aspParams() As SqlParameter) As clsDsxGraderPendingTransactions
 
     Try

@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsDbxGraderPendingTransactions
     '----------------------------------------------------------
     'This method inserts a record into the table.
     '----------------------------------------------------------
-    Friend Overloads Shared Function Insert(ByVal lngBatchNo As Long, _
+    Friend Shared Function Insert(ByVal lngBatchNo As Long, _
                                             ByVal lngLabelTransactionNo As Long, _
                                             ByVal strProductCode As String, _
                                             ByVal strGradeCode As String, _
@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class clsDbxGraderPendingTransactions
     '----------------------------------------------------------
     'This method inserts a record into the table.
     '----------------------------------------------------------
-    Friend Overloads Shared Sub Insert(ByVal guidGraderTransactionID As Guid, _
+    Friend Shared Sub Insert(ByVal guidGraderTransactionID As Guid, _
                                             ByVal lngBatchNo As Long, _
                                             ByVal lngLabelTransactionNo As Long, _
                                             ByVal strProductCode As String, _
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsDbxGraderPendingTransactions
     '----------------------------------------------------------
     'This method inserts a record into the table.
     '----------------------------------------------------------
-    Friend Overloads Shared Function Insert(ByVal scConnection As SqlConnection, _
+    Friend Shared Function Insert(ByVal scConnection As SqlConnection, _
                                             ByVal lngBatchNo As Long, _
                                             ByVal lngLabelTransactionNo As Long, _
                                             ByVal strProductCode As String, _
@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsDbxGraderPendingTransactions
     '----------------------------------------------------------
     'This method inserts a record into the table.
     '----------------------------------------------------------
-    Friend Overloads Shared Sub Insert(ByVal scConnection As SqlConnection, _
+    Friend Shared Sub Insert(ByVal scConnection As SqlConnection, _
                                             ByVal guidGraderTransactionID As Guid, _
                                             ByVal lngBatchNo As Long, _
                                             ByVal lngLabelTransactionNo As Long, _

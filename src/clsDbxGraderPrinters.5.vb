@@ -1,13 +1,13 @@
 Imports System.Data.SqlClient
 
-Partial Module clsDbxGraderPrinters
+Partial Friend NotInheritable Class clsDbxGraderPrinters
 
 #Region " Select Statements "
 	''' <summary>
 	''' Returns printers matching every given parameter as a typed table. String values are compared
 	''' with LIKE and all other values with =. With no parameters, every row comes back.
 	''' </summary>
-	Friend Function GetDataTableLike( _
+	Friend Shared Function GetDataTableLike( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal ParamArray aspParams() As SqlParameter) _
 	 As clsDtxGraderPrinters
@@ -82,7 +82,7 @@ Partial Module clsDbxGraderPrinters
 	''' <summary>
 	''' Same filtering as GetDataTableLike, followed by an ORDER BY.
 	''' </summary>
-	Friend Function GetDataTableLikeSort( _
+	Friend Shared Function GetDataTableLikeSort( _
 		ByVal strOrderBy As String, _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal ParamArray aspParams() As SqlParameter) _
@@ -148,7 +148,7 @@ Partial Module clsDbxGraderPrinters
 	''' <summary>
 	''' Returns the row with the given ID as a typed table, or an empty table when there is none.
 	''' </summary>
-	Friend Function GetDataTable( _
+	Friend Shared Function GetDataTable( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal intGraderPrinterID As Integer) _
 	 As clsDtxGraderPrinters
@@ -189,7 +189,7 @@ Partial Module clsDbxGraderPrinters
 	''' <summary>
 	''' Same as GetDataTable, with a checked ORDER BY.
 	''' </summary>
-	Friend Function GetDataTableSort( _
+	Friend Shared Function GetDataTableSort( _
 		ByVal strOrderBy As String, _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal intGraderPrinterID As Integer) _
@@ -229,7 +229,7 @@ Partial Module clsDbxGraderPrinters
 	''' <summary>
 	''' Returns every printer row, unfiltered, in a typed data set.
 	''' </summary>
-	Friend Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsxGraderPrinters
+	Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsxGraderPrinters
 		Try
 			Dim strSql As String
 
@@ -265,7 +265,7 @@ Partial Module clsDbxGraderPrinters
 	''' <summary>
 	''' Same as the unfiltered GetDataSet, with a checked ORDER BY.
 	''' </summary>
-	Friend Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsxGraderPrinters
+	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsxGraderPrinters
 		Try
 			Dim strSql As String
 
@@ -300,7 +300,7 @@ Partial Module clsDbxGraderPrinters
 	''' Exact-match version: every parameter, strings included, is compared with =, so % and _ are
 	''' matched literally.
 	''' </summary>
-	Friend Function GetDataSet( _
+	Friend Shared Function GetDataSet( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal ParamArray aspParams() As SqlParameter) _
 	 As clsDsxGraderPrinters
@@ -357,7 +357,7 @@ Partial Module clsDbxGraderPrinters
 	''' <summary>
 	''' Exact-match filtering as in GetDataSet, followed by a checked ORDER BY.
 	''' </summary>
-	Friend Function GetDataSetSort( _
+	Friend Shared Function GetDataSetSort( _
 		ByVal strOrderBy As String, _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal ParamArray aspParams() As SqlParameter) _
@@ -416,7 +416,7 @@ Partial Module clsDbxGraderPrinters
 	''' <summary>
 	''' Data set counterpart of GetDataTableLike, with the same LIKE/= choice per value type.
 	''' </summary>
-	Friend Function GetDataSetLike( _
+	Friend Shared Function GetDataSetLike( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal ParamArray aspParams() As SqlParameter) _
 	 As clsDsxGraderPrinters
@@ -477,7 +477,7 @@ Partial Module clsDbxGraderPrinters
 	''' <summary>
 	''' LIKE/= filtering as in GetDataSetLike, followed by a checked ORDER BY.
 	''' </summary>
-	Friend Function GetDataSetLikeSort( _
+	Friend Shared Function GetDataSetLikeSort( _
 		ByVal strOrderBy As String, _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal ParamArray aspParams() As SqlParameter) _
@@ -542,7 +542,7 @@ Partial Module clsDbxGraderPrinters
 	''' Returns the row with the given ID in a typed data set, which is empty when no row has that
 	''' ID.
 	''' </summary>
-	Friend Function GetDataSet( _
+	Friend Shared Function GetDataSet( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal intGraderPrinterID As Integer) _
 	 As clsDsxGraderPrinters
@@ -582,7 +582,7 @@ Partial Module clsDbxGraderPrinters
 	''' <summary>
 	''' Same as the ID version of GetDataSet, with a checked ORDER BY.
 	''' </summary>
-	Friend Function GetDataSetSort( _
+	Friend Shared Function GetDataSetSort( _
 		ByVal strOrderBy As String, _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal intGraderPrinterID As Integer) _
@@ -624,7 +624,7 @@ Partial Module clsDbxGraderPrinters
 	''' Runs the same query as the ID version of GetDataSet; only the method name in the error
 	''' message differs.
 	''' </summary>
-	Friend Function GetRecord(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
 	 ByVal intGraderPrinterID As Integer) As clsDsxGraderPrinters
 		Try
 			Dim strSql As String
@@ -660,7 +660,7 @@ Partial Module clsDbxGraderPrinters
 	''' <summary>
 	''' Exact-match lookup by any columns. All rows that match are returned, not just one.
 	''' </summary>
-	Friend Function GetRecord(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
 	 ByVal ParamArray aspParams() As SqlParameter) As clsDsxGraderPrinters
 		Try
 			Dim strSql As String
@@ -711,7 +711,7 @@ Partial Module clsDbxGraderPrinters
 	End Function
 
 	' Accepts only a comma separated list of the table's columns, each with an optional ASC or DESC.
-	Private Function CheckOrderBy(ByVal strOrderBy As String) As String
+	Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 		' This list must name the same columns as the SELECT lists above. A column missing here
 		' cannot be sorted on.
 		Dim astrColumns() As String = {"GraderPrinterID", "GraderPrinterNo", "GraderPrinterIPAddress", _
@@ -755,4 +755,4 @@ Partial Module clsDbxGraderPrinters
 
 #End Region ' Select Statements
 
-End Module
+End Class
