@@ -208,13 +208,11 @@ Namespace Infragistics.Win.UltraWinGrid
         End Property
 
         ''' <summary>Adds an unbound column.</summary>
-        Public Function Add(key As String, caption As String) As UltraGridColumn
+        Public Sub Add(key As String, caption As String)
             Dim gridColumn As New DataGridViewTextBoxColumn() With {.Name = key, .HeaderText = caption}
             m_grid.Columns.Add(gridColumn)
-            Dim col As New UltraGridColumn(gridColumn)
-            m_lstColumns.Add(col)
-            Return col
-        End Function
+            m_lstColumns.Add(New UltraGridColumn(gridColumn))
+        End Sub
 
         Friend Function FromGridColumn(gridColumn As DataGridViewColumn) As UltraGridColumn
             Return m_lstColumns.Find(Function(c) c.GridColumn Is gridColumn)
