@@ -46,12 +46,13 @@ Module Program
             Dim file = FindFile(DataFolder, name & ".sqlite")
             Dim isNew = file Is Nothing
             If isNew Then file = Path.Combine(DataFolder, name & ".sqlite")
+            ' Mono.Data.Sqlite sets journal_mode=DELETE at each Open (it knows no WAL), so the sessions
+            ' of one file wait for each other's writes through the busy timeout
             Dim cn As New SqliteConnection(New SqliteConnectionStringBuilder With {.DataSource = file, .Pooling = False}.ToString())
             cn.Open()
             Dim engine As New SqlEngine(cn)
             engine.Exec("PRAGMA busy_timeout = 30000")
             If isNew Then
-                engine.Exec("PRAGMA journal_mode = WAL")
                 Dim script = If(ScriptsFolder Is Nothing, Nothing, FindFile(ScriptsFolder, name & ".sql"))
                 If script IsNot Nothing Then RunScript(engine, script)
             End If

@@ -196,6 +196,7 @@ Public Module TSql
 
     Private Function StartsStatement(cur As List(Of String), u As String) As Boolean
         Dim first = Up(cur(0)), prev = Up(cur(cur.Count - 1))
+        If first = "WITH" AndAlso {"SELECT", "INSERT", "UPDATE", "DELETE"}.Contains(u) Then Return False
         Select Case u
             Case "CREATE", "USE"
                 Return True
@@ -379,7 +380,8 @@ Public Module TSql
                     ElseIf At(e, k + 1) = "(" Then
                         k = Matching(e, k + 1)
                     End If
-                    c.DefaultExpr = "(" & Join(e.GetRange(i + 1, k - i)) & ")"
+                    c.DefaultExpr = Join(e.GetRange(i + 1, k - i))
+                    If At(e, i + 1) <> "(" Then c.DefaultExpr = "(" & c.DefaultExpr & ")"
                     i = k + 1
                 Case Else
                     c.Rest.Add(e(i))
