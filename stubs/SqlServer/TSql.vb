@@ -475,18 +475,21 @@ Public Module TSql
             Case "ADD"
                 For Each e In SplitTop(t, i + 1, t.Count)
                     Dim k = If(Up(e(0)) = "CONSTRAINT", 2, 0)
+                    Dim expr As String
                     Select Case Up(At(e, k))
                         Case "DEFAULT" ' ADD CONSTRAINT [DF_x] DEFAULT (expr) FOR [column]
                             Dim f = e.FindIndex(Function(x) Up(x) = "FOR")
-                            result.Add(New SqlStep With {.Kind = StepKind.SetDefault, .Table = Unquote(table),
-                                .Column = Unquote(e(f + 1)), .Sql = "(" & Join(e.GetRange(k + 1, f - k - 1)) & ")"})
+                            expr = Join(e.GetRange(k + 1, f - k - 1))
+                            If At(e, k + 1) <> "(" Then expr = "(" & expr & ")"
+                            result.Add(New SqlStep With {.Kind = StepKind.SetDefault, .Table = Unquote(table), .Column = Unquote(e(f + 1)), .Sql = expr})
                         Case "PRIMARY", "UNIQUE", "FOREIGN", "CHECK" ' SQLite cannot add these to a table
                             result.Add(New SqlStep With {.Kind = StepKind.NoOp})
                         Case Else
                             Dim c = ParseColumn(e)
                             c.Identity = False
                             c.PrimaryKey = False
-                            Dim expr = c.DefaultExpr, notNull = c.NotNull
+                            Dim notNull = c.NotNull
+                            expr = c.DefaultExpr
                             ' SQLite adds columns only with constant defaults: a getdate()/newid() default
                             ' is put into the stored schema afterwards
                             Dim late = expr IsNot Nothing AndAlso (expr.Contains("strftime(") OrElse expr.Contains("randomblob("))
