@@ -210,6 +210,17 @@ Public Class TdsSession
     ''' <summary>RPC requests: sp_executesql with its statement, declarations and values.</summary>
     Private Sub Rpc(m As Byte(), w As TdsWriter)
         Dim p = HeadersLength(m)
+        Try
+            RpcCalls(m, p, w)
+        Catch ex As Exception ' a request this stand-in cannot read
+            Dim number As Integer, message As String = Nothing
+            SqlEngine.Describe(ex, number, message)
+            w.ErrorToken(number, message)
+            w.Done(&HFE, &H2, 0, 0)
+        End Try
+    End Sub
+
+    Private Sub RpcCalls(m As Byte(), p As Integer, w As TdsWriter)
         Do
             Dim nameLength = BitConverter.ToUInt16(m, p)
             Dim proc As String
