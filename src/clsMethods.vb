@@ -191,6 +191,17 @@ Public Class clsMethods
     End Sub
 
     ''' <summary>
+    ''' Errors are swallowed, so the file may still be there afterwards.
+    ''' </summary>
+    Public Shared Sub DeleteFile(strFilePath As String)
+        Try
+            File.Delete(strFilePath)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A failed connect or directory change throws. A failed unlock or PutFile only writes to the
     ''' console and returns, so the caller sees no error.
     ''' </summary>
