@@ -1,8 +1,6 @@
 ' Stand-in for Chilkat's FTP component, which can't be had here; written from clsMethods' calls.
 ' The licence check (UnlockComponent) always refuses, and every other call refuses while the
 ' component is not unlocked. The FTP work itself is handed to the framework's FtpWebRequest.
-Imports System.IO
-Imports System.Net
 
 Namespace Chilkat
     Public Class Ftp2
