@@ -23,14 +23,14 @@ Module modDbUpgrade
                                             New UpgradeField("LeftBayFieldID", SqlDbType.NVarChar, 50, -1, False, False, Nothing, False), _
                                             New UpgradeField("LeftBayGrowerID", SqlDbType.NVarChar, 50, -1, False, False, Nothing, False), _
                                             New UpgradeField("LeftBayVendorID", SqlDbType.NVarChar, 50, -1, False, False, Nothing, False), _
-                                            New UpgradeField("LeftBayLot", SqlDbType.NVarChar, 50, -1, False, True, Nothing, False), _
+                                            New UpgradeField("LeftBayLotNo", SqlDbType.NVarChar, 50, -1, False, True, Nothing, False), _
                                             New UpgradeField("LeftBayLabelName", SqlDbType.NVarChar, 50, -1, False, False, Nothing, False), _
                                             New UpgradeField("RightBayNo", SqlDbType.Int, "", -1, False, False, Nothing, False), _
                                             New UpgradeField("RightBayProductCode", SqlDbType.NVarChar, 50, -1, False, False, Nothing, False), _
                                             New UpgradeField("RightBayFieldID", SqlDbType.NVarChar, 50, -1, False, False, Nothing, False), _
                                             New UpgradeField("RightBayGrowerID", SqlDbType.NVarChar, 50, -1, False, False, Nothing, False), _
                                             New UpgradeField("RightBayVendorID", SqlDbType.NVarChar, 50, -1, False, False, Nothing, False), _
-                                            New UpgradeField("RightBayLot", SqlDbType.NVarChar, 50, -1, False, True, Nothing, False), _
+                                            New UpgradeField("RightBayLotNo", SqlDbType.NVarChar, 50, -1, False, True, Nothing, False), _
                                             New UpgradeField("RightBayLabelName", SqlDbType.NVarChar, 50, -1, False, False, Nothing, False), _
                                             New UpgradeField("IsActive", SqlDbType.Bit, "", -1, False, False, Nothing, False)), _
                             New UpgradeTable("TRANSACTION", _
