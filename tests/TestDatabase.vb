@@ -35,7 +35,9 @@ Public NotInheritable Class TestDatabase
         Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(RepoRoot, "stubs", "SqlServer", "bin", "Debug", "net48", "SqlServerStandIn.exe") & """ " & Port & " """ & strData & """ """ & Path.Combine(RepoRoot, "src", "Database") & """")
         psi.UseShellExecute = False
         psi.RedirectStandardOutput = True
+        psi.RedirectStandardError = True
         s_Process = Process.Start(psi)
+        s_Process.BeginErrorReadLine()
         Do
             Dim strLine As String = s_Process.StandardOutput.ReadLine()
             If strLine Is Nothing Then Throw New InvalidOperationException("The SQL Server stand-in did not start.")
