@@ -1,8 +1,9 @@
 ' Stand-in for Microsoft SQL Server, used here because none can be had on this machine.
 ' This part turns the T-SQL that the project and its database scripts send into SQLite
-' statements. Only the forms they use are handled: [names], TOP n, @@Identity, LEN, ISNULL,
-' getdate(), newid(), SET ... (ignored), CREATE TABLE with IDENTITY/DEFAULT/constraints,
-' ALTER TABLE ... ADD, CREATE INDEX, INFORMATION_SCHEMA.TABLES/COLUMNS.
+' statements. Only the forms they use are handled: [names], statements split at ';', SELECT TOP n,
+' @@Identity, LEN, getdate(), newid(), SET ... (ignored), CREATE TABLE with IDENTITY(1,1),
+' DEFAULT (...) and CONSTRAINT [PK_x] PRIMARY KEY (...), ALTER TABLE [t] ADD one column,
+' INFORMATION_SCHEMA.TABLES/COLUMNS (TABLE_NAME, COLUMN_NAME).
 Imports System.Text.RegularExpressions
 
 Public Enum StepKind
@@ -28,20 +29,17 @@ Public Module TSql
     Public Const IdentityExpr As String = "last_insert_rowid()"
     Const NowExpr As String = "(strftime('%Y-%m-%d %H:%M:%f','now','localtime'))"
     Const GuidExpr As String = "(hex(randomblob(4))||'-'||hex(randomblob(2))||'-'||hex(randomblob(2))||'-'||hex(randomblob(2))||'-'||hex(randomblob(6)))"
-    Const TablesView As String = "(SELECT 'dbo' AS TABLE_SCHEMA, name COLLATE NOCASE AS TABLE_NAME, " &
-        "CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM sqlite_master " &
-        "WHERE type IN ('table', 'view') AND name NOT LIKE 'sqlite!_%' ESCAPE '!')"
-    Const ColumnsView As String = "(SELECT 'dbo' AS TABLE_SCHEMA, m.name COLLATE NOCASE AS TABLE_NAME, " &
-        "c.name COLLATE NOCASE AS COLUMN_NAME, c.cid + 1 AS ORDINAL_POSITION, " &
-        "lower(CASE WHEN instr(c.type, '(') > 0 THEN substr(c.type, 1, instr(c.type, '(') - 1) ELSE c.type END) AS DATA_TYPE, " &
-        "CASE WHEN c.[notnull] = 0 THEN 'YES' ELSE 'NO' END AS IS_NULLABLE " &
+    Const TablesView As String = "(SELECT name COLLATE NOCASE AS TABLE_NAME FROM sqlite_master " &
+        "WHERE type = 'table' AND name NOT LIKE 'sqlite!_%' ESCAPE '!')"
+    Const ColumnsView As String = "(SELECT m.name COLLATE NOCASE AS TABLE_NAME, c.name COLLATE NOCASE AS COLUMN_NAME " &
         "FROM sqlite_master m JOIN pragma_table_info(m.name) c WHERE m.type = 'table' AND m.name NOT LIKE 'sqlite!_%' ESCAPE '!')"
-    ReadOnly TextTypes As String() = {"CHAR", "NCHAR", "VARCHAR", "NVARCHAR", "TEXT", "NTEXT", "SYSNAME", "XML", "UNIQUEIDENTIFIER"}
+    ReadOnly TextTypes As String() = {"VARCHAR", "NVARCHAR", "UNIQUEIDENTIFIER"}
 
     ''' <summary>Translates one T-SQL batch (no GO lines) into SQLite steps.</summary>
     Public Function Translate(sql As String) As List(Of SqlStep)
         Dim steps As New List(Of SqlStep)
-        For Each statement In SplitStatements(Tokenize(sql))
+        Dim tokens = Tokenize(sql)
+        For Each statement In SplitTop(tokens, 0, tokens.Count, ";")
             steps.AddRange(Rewrite(statement))
         Next
         Return steps
@@ -49,8 +47,8 @@ Public Module TSql
 
 #Region "Tokens"
 
-    ''' <summary>Splits SQL into tokens: words, [names], 'strings', numbers, symbols. Comments are
-    ''' dropped except the identity markers this stand-in writes into CREATE TABLE.</summary>
+    ''' <summary>Splits SQL into tokens: words, [names], 'strings', numbers, symbols. -- comments are
+    ''' dropped; an identity marker this stand-in writes into CREATE TABLE is one token.</summary>
     Public Function Tokenize(sql As String) As List(Of String)
         Dim list As New List(Of String)
         Dim i = 0
@@ -64,18 +62,11 @@ Public Module TSql
                 i = sql.IndexOf(ChrW(10), i)
                 If i < 0 Then i = sql.Length
                 Continue While
-            ElseIf c = "/"c AndAlso Peek(sql, i + 1) = "*"c Then
+            End If
+            If c = "/"c AndAlso Peek(sql, i + 1) = "*"c Then
                 Dim e = sql.IndexOf("*/", i + 2, StringComparison.Ordinal)
                 i = If(e < 0, sql.Length, e + 2)
-                If String.CompareOrdinal(sql, start, "/*identity:", 0, 11) = 0 Then list.Add(sql.Substring(start, i - start))
-                Continue While
-            End If
-            If (c = "N"c OrElse c = "n"c) AndAlso Peek(sql, i + 1) = "'"c Then
-                i += 1 ' N'...' is a plain string for SQLite
-                start = i
-                c = "'"c
-            End If
-            If c = "'"c OrElse c = "["c OrElse c = """"c Then
+            ElseIf c = "'"c OrElse c = "["c OrElse c = """"c Then
                 Dim close = If(c = "["c, "]"c, c)
                 i += 1
                 While i < sql.Length
@@ -98,7 +89,7 @@ Public Module TSql
                         i += 1
                     End While
                 End If
-            ElseIf i + 1 < sql.Length AndAlso {"<>", "<=", ">=", "!=", "||", "!<", "!>"}.Contains(sql.Substring(i, 2)) Then
+            ElseIf i + 1 < sql.Length AndAlso {"<>", "<=", ">=", "!=", "||"}.Contains(sql.Substring(i, 2)) Then
                 i += 2
             Else
                 i += 1
@@ -154,14 +145,14 @@ Public Module TSql
         Throw New FormatException("Incorrect syntax: missing ')'.")
     End Function
 
-    ''' <summary>Splits t(from..until-1) at the commas outside parentheses.</summary>
-    Private Function SplitTop(t As List(Of String), from As Integer, until As Integer) As List(Of List(Of String))
+    ''' <summary>Splits t(from..until-1) at the commas (or sep) outside parentheses.</summary>
+    Private Function SplitTop(t As List(Of String), from As Integer, until As Integer, Optional sep As String = ",") As List(Of List(Of String))
         Dim parts As New List(Of List(Of String)) From {New List(Of String)}
         Dim depth = 0
         For i = from To until - 1
             If t(i) = "(" Then depth += 1
             If t(i) = ")" Then depth -= 1
-            If t(i) = "," AndAlso depth = 0 Then
+            If t(i) = sep AndAlso depth = 0 Then
                 parts.Add(New List(Of String))
             Else
                 parts(parts.Count - 1).Add(t(i))
@@ -175,70 +166,18 @@ Public Module TSql
 
 #Region "Statements"
 
-    ''' <summary>Splits at ';' and where a new statement clearly starts without one.</summary>
-    Private Function SplitStatements(tokens As List(Of String)) As List(Of List(Of String))
-        Dim result As New List(Of List(Of String))
-        Dim cur As New List(Of String)
-        Dim depth = 0
-        For Each t In tokens
-            If t = ";" OrElse (depth = 0 AndAlso cur.Count > 0 AndAlso StartsStatement(cur, Up(t))) Then
-                If cur.Count > 0 Then result.Add(cur)
-                cur = New List(Of String)
-                If t = ";" Then Continue For
-            End If
-            If t = "(" Then depth += 1
-            If t = ")" Then depth -= 1
-            cur.Add(t)
-        Next
-        If cur.Count > 0 Then result.Add(cur)
-        Return result
-    End Function
-
-    Private Function StartsStatement(cur As List(Of String), u As String) As Boolean
-        Dim first = Up(cur(0)), prev = Up(cur(cur.Count - 1))
-        If first = "WITH" AndAlso {"SELECT", "INSERT", "UPDATE", "DELETE"}.Contains(u) Then Return False
-        Select Case u
-            Case "CREATE", "USE"
-                Return True
-            Case "ALTER", "DROP"
-                Return first <> "ALTER"
-            Case "SET"
-                Return prev <> "DELETE" AndAlso prev <> "UPDATE" AndAlso
-                    (first <> "UPDATE" OrElse cur.Any(Function(x) Up(x) = "SET"))
-            Case "INSERT", "UPDATE", "DELETE"
-                Return prev <> "ON"
-            Case "SELECT"
-                Return Not {"UNION", "ALL", "EXCEPT", "INTERSECT", "AS"}.Contains(prev) AndAlso
-                    Not (first = "INSERT" AndAlso Not cur.Any(Function(x) Up(x) = "VALUES"))
-        End Select
-        Return False
-    End Function
-
     Private Function Rewrite(src As List(Of String)) As List(Of SqlStep)
         Dim t = Generic(src)
-        Dim second = Up(At(t, 1))
         Select Case Up(t(0))
-            Case "SET", "USE", "PRINT"   ' session options such as IDENTITY_INSERT or NOCOUNT need nothing here
+            Case "SET"   ' a session option such as IDENTITY_INSERT needs nothing here
                 Return Steps(New SqlStep With {.Kind = StepKind.NoOp})
-            Case "CREATE"
-                If second = "TABLE" Then Return Steps(Make(CreateTable(t), StepKind.Other))
-                If second = "DATABASE" Then Return Steps(New SqlStep With {.Kind = StepKind.NoOp})
-                Return Steps(Make(CleanDdl(t), StepKind.Other))
-            Case "ALTER"
-                If second = "TABLE" Then Return AlterTable(t)
-                Return Steps(New SqlStep With {.Kind = StepKind.NoOp}) ' ALTER DATABASE
-            Case "SELECT", "WITH"
+            Case "CREATE" ' CREATE TABLE
+                Return Steps(Make(CreateTable(t), StepKind.Other))
+            Case "ALTER" ' ALTER TABLE ... ADD
+                Return AlterTable(t)
+            Case "SELECT"
                 Dim s = Make(t, StepKind.Query)
-                For i = 0 To t.Count - 1
-                    If t(i) <> IdentityExpr Then Continue For
-                    If Up(At(t, i + 1)) = "AS" Then
-                        s.IdentityNames.Add(Unquote(At(t, i + 2)))
-                    ElseIf At(t, i + 1).StartsWith("[") Then
-                        s.IdentityNames.Add(Unquote(At(t, i + 1)))
-                    Else
-                        s.IdentityNames.Add(IdentityExpr)
-                    End If
-                Next
+                If t.Contains(IdentityExpr) Then s.IdentityNames.Add(IdentityExpr)
                 Return Steps(s)
             Case "INSERT"
                 Return Steps(Make(t, StepKind.Change, &HC3))
@@ -260,18 +199,14 @@ Public Module TSql
         Return s
     End Function
 
-    ''' <summary>Rewrites names, functions, TOP and INFORMATION_SCHEMA anywhere in a statement.</summary>
+    ''' <summary>Rewrites @@Identity, functions, (max), INFORMATION_SCHEMA and TOP in a statement.</summary>
     Private Function Generic(src As List(Of String)) As List(Of String)
         Dim t As New List(Of String)
         Dim i = 0
         While i < src.Count
             Dim u = Up(src(i)), nx = At(src, i + 1)
-            If (u = "DBO" OrElse u = "[DBO]") AndAlso nx = "." Then
-                i += 2
-                Continue While
-            End If
-            If (u = "INFORMATION_SCHEMA" OrElse u = "[INFORMATION_SCHEMA]") AndAlso nx = "." Then
-                Select Case Up(Unquote(At(src, i + 2)))
+            If u = "INFORMATION_SCHEMA" AndAlso nx = "." Then
+                Select Case Up(At(src, i + 2))
                     Case "TABLES" : t.Add(TablesView)
                     Case "COLUMNS" : t.Add(ColumnsView)
                     Case Else : Throw New NotSupportedException("INFORMATION_SCHEMA." & At(src, i + 2) & " is not supported by the stand-in.")
@@ -281,51 +216,22 @@ Public Module TSql
             End If
             Dim r As String = Nothing
             If u = "@@IDENTITY" Then r = IdentityExpr
-            If u = "@@ROWCOUNT" Then r = "changes()"
-            If nx = "(" Then
-                Select Case u
-                    Case "LEN" : r = "length"
-                    Case "ISNULL" : r = "ifnull"
-                    Case "SUBSTRING" : r = "substr"
-                    Case "GETDATE", "NEWID", "SCOPE_IDENTITY"
-                        If At(src, i + 2) = ")" Then
-                            r = If(u = "GETDATE", NowExpr, If(u = "NEWID", GuidExpr, IdentityExpr))
-                            i += 2
-                        End If
-                End Select
+            If u = "LEN" AndAlso nx = "(" Then r = "length"
+            If (u = "GETDATE" OrElse u = "NEWID") AndAlso nx = "(" AndAlso At(src, i + 2) = ")" Then
+                r = If(u = "GETDATE", NowExpr, GuidExpr)
+                i += 2
             End If
             If u = "MAX" AndAlso nx = ")" AndAlso t.Count >= 2 AndAlso t(t.Count - 1) = "(" AndAlso
                 {"VARCHAR", "NVARCHAR", "VARBINARY"}.Contains(Up(Unquote(t(t.Count - 2)))) Then r = "2147483647"
             t.Add(If(r, src(i)))
             i += 1
         End While
-        ApplyTop(t)
+        If Up(t(0)) = "SELECT" AndAlso Up(At(t, 1)) = "TOP" Then ' SELECT TOP n ... becomes SELECT ... LIMIT n
+            t.AddRange({"LIMIT", t(2)})
+            t.RemoveRange(1, 2)
+        End If
         Return t
     End Function
-
-    ''' <summary>SELECT [DISTINCT] TOP n ... becomes SELECT [DISTINCT] ... LIMIT n, per (sub)query.</summary>
-    Private Sub ApplyTop(t As List(Of String))
-        For i = t.Count - 1 To 0 Step -1
-            If Up(t(i)) <> "SELECT" Then Continue For
-            Dim j = i + 1
-            If Up(At(t, j)) = "DISTINCT" OrElse Up(At(t, j)) = "ALL" Then j += 1
-            If Up(At(t, j)) <> "TOP" Then Continue For
-            Dim last = If(At(t, j + 1) = "(", Matching(t, j + 1), j + 1)
-            Dim count = t.GetRange(j + 1, last - j)
-            t.RemoveRange(j, last - j + 1)
-            Dim e = j, depth = 0
-            While e < t.Count
-                If t(e) = "(" Then depth += 1
-                If t(e) = ")" Then
-                    If depth = 0 Then Exit While
-                    depth -= 1
-                End If
-                e += 1
-            End While
-            t.Insert(e, "LIMIT")
-            t.InsertRange(e + 1, count)
-        Next
-    End Sub
 
 #End Region
 
@@ -333,55 +239,30 @@ Public Module TSql
 
     Private Class ColDef
         Public Name As String, Type As String, DefaultExpr As String
-        Public Identity As Boolean, PrimaryKey As Boolean, NotNull As Boolean, Collate As Boolean
+        Public Identity As Boolean, NotNull As Boolean
         Public Rest As New List(Of String)
     End Class
 
-    ReadOnly ConstraintWords As String() = {"IDENTITY", "NOT", "NULL", "DEFAULT", "PRIMARY", "UNIQUE", "CONSTRAINT", "COLLATE", "CHECK", "REFERENCES"}
-
+    ''' <summary>[name] type [IDENTITY(1,1)] NULL|NOT NULL [DEFAULT (expression)]</summary>
     Private Function ParseColumn(e As List(Of String)) As ColDef
-        Dim c As New ColDef With {.Name = e(0)}
-        Dim i = 1
-        If i < e.Count AndAlso Not ConstraintWords.Contains(Up(e(i))) AndAlso e(i) <> "(" Then
-            c.Type = Unquote(e(i))
-            i += 1
-            If At(e, i) = "(" Then
-                Dim k = Matching(e, i)
-                c.Type &= "(" & String.Join(",", e.GetRange(i + 1, k - i - 1).Where(Function(x) x <> ",")) & ")"
-                i = k + 1
-            End If
+        Dim c As New ColDef With {.Name = e(0), .Type = e(1)}
+        Dim i = 2
+        If At(e, i) = "(" Then
+            Dim k = Matching(e, i)
+            c.Type &= "(" & String.Join(",", e.GetRange(i + 1, k - i - 1).Where(Function(x) x <> ",")) & ")"
+            i = k + 1
         End If
         While i < e.Count
             Select Case Up(e(i))
                 Case "IDENTITY"
                     c.Identity = True
-                    i += 1
-                    If At(e, i) = "(" Then i = Matching(e, i) + 1
-                Case "CLUSTERED", "NONCLUSTERED", "ROWGUIDCOL", "SPARSE"
-                    i += 1
-                Case "CONSTRAINT"
-                    i += 2
+                    i = Matching(e, i + 1) + 1
                 Case "NOT"
-                    If Up(At(e, i + 1)) = "NULL" Then c.NotNull = True
-                    i += If(Up(At(e, i + 1)) = "FOR", 3, 2) ' NOT FOR REPLICATION
-                Case "PRIMARY"
-                    c.PrimaryKey = True
-                    i += 2
-                Case "COLLATE"
-                    c.Collate = True
-                    c.Rest.AddRange({"COLLATE", If(Up(At(e, i + 1)).Contains("_CS"), "BINARY", "NOCASE")})
+                    c.NotNull = True
                     i += 2
                 Case "DEFAULT"
-                    Dim k = i + 1
-                    If At(e, k) = "(" Then
-                        k = Matching(e, k)
-                    ElseIf At(e, k) = "-" OrElse At(e, k) = "+" Then
-                        k += 1
-                    ElseIf At(e, k + 1) = "(" Then
-                        k = Matching(e, k + 1)
-                    End If
+                    Dim k = Matching(e, i + 1)
                     c.DefaultExpr = Join(e.GetRange(i + 1, k - i))
-                    If At(e, i + 1) <> "(" Then c.DefaultExpr = "(" & c.DefaultExpr & ")"
                     i = k + 1
                 Case Else
                     c.Rest.Add(e(i))
@@ -393,73 +274,32 @@ Public Module TSql
 
     Private Function EmitColumn(c As ColDef) As List(Of String)
         Dim o As New List(Of String) From {c.Name}
-        If c.Identity AndAlso c.PrimaryKey Then
+        If c.Identity Then
             ' SQLite numbers rows itself only for INTEGER PRIMARY KEY; the marker keeps the declared type
-            o.AddRange({"INTEGER", "PRIMARY", "KEY", "AUTOINCREMENT", "/*identity:" & If(c.Type, "int") & "*/"})
+            o.AddRange({"INTEGER", "PRIMARY", "KEY", "AUTOINCREMENT", "/*identity:" & c.Type & "*/"})
         Else
-            If c.Type IsNot Nothing Then o.Add(c.Type)
-            If c.PrimaryKey Then o.AddRange({"PRIMARY", "KEY"})
+            o.Add(c.Type)
         End If
-        Dim baseType = Up(Regex.Replace(If(c.Type, ""), "\(.*", ""))
-        If TextTypes.Contains(baseType) AndAlso Not c.Collate Then o.AddRange({"COLLATE", "NOCASE"})
+        If TextTypes.Contains(Up(Regex.Replace(c.Type, "\(.*", ""))) Then o.AddRange({"COLLATE", "NOCASE"})
         If c.NotNull Then o.AddRange({"NOT", "NULL"})
         If c.DefaultExpr IsNot Nothing Then o.AddRange({"DEFAULT", c.DefaultExpr})
         o.AddRange(c.Rest)
         Return o
     End Function
 
-    ''' <summary>Drops the storage options SQLite has no use for (CLUSTERED, WITH (...), ON [PRIMARY]).</summary>
-    Private Function CleanDdl(t As List(Of String)) As List(Of String)
-        Dim o As New List(Of String)
-        Dim i = 0
-        While i < t.Count
-            Dim u = Up(t(i))
-            If u = "CLUSTERED" OrElse u = "NONCLUSTERED" Then
-                i += 1
-            ElseIf (u = "WITH" OrElse u = "INCLUDE") AndAlso At(t, i + 1) = "(" Then
-                i = Matching(t, i + 1) + 1
-            ElseIf (u = "ON" AndAlso Up(Unquote(At(t, i + 1))) = "PRIMARY") OrElse u = "TEXTIMAGE_ON" Then
-                i += 2
-            Else
-                o.Add(t(i))
-                i += 1
-            End If
-        End While
-        Return o
-    End Function
-
+    ''' <summary>Columns and a CONSTRAINT [PK_x] PRIMARY KEY (...); in a table with an identity
+    ''' column that column is the key.</summary>
     Private Function CreateTable(t As List(Of String)) As List(Of String)
         Dim open = t.IndexOf("(")
         Dim close = Matching(t, open)
-        Dim cols As New List(Of ColDef), others As New List(Of List(Of String))
-        Dim pk As List(Of String) = Nothing
+        Dim cols As New List(Of ColDef), pk As List(Of String) = Nothing
         For Each e In SplitTop(t, open + 1, close)
-            Dim k = If(Up(e(0)) = "CONSTRAINT", 2, 0)
-            Select Case Up(At(e, k))
-                Case "PRIMARY", "UNIQUE", "FOREIGN", "CHECK"
-                    e = CleanDdl(e)
-                    If Up(At(e, k)) = "PRIMARY" Then pk = e
-                    others.Add(e)
-                Case "INDEX" ' inline index: left out
-                Case Else
-                    cols.Add(ParseColumn(e))
-            End Select
+            If Up(e(0)) = "CONSTRAINT" Then pk = e Else cols.Add(ParseColumn(e))
         Next
-        Dim ident = cols.FirstOrDefault(Function(c) c.Identity)
-        If ident IsNot Nothing AndAlso Not ident.PrimaryKey Then
-            Dim pkCols = If(pk Is Nothing, Nothing,
-                pk.Skip(pk.IndexOf("(") + 1).Where(Function(x) x <> "," AndAlso x <> ")" AndAlso Up(x) <> "ASC" AndAlso Up(x) <> "DESC").ToList())
-            If pk Is Nothing AndAlso Not cols.Any(Function(c) c.PrimaryKey) Then
-                ident.PrimaryKey = True
-            ElseIf pkCols IsNot Nothing AndAlso pkCols.Count = 1 AndAlso Unquote(pkCols(0)).Equals(Unquote(ident.Name), StringComparison.OrdinalIgnoreCase) Then
-                others.Remove(pk)
-                ident.PrimaryKey = True
-            Else
-                ident.Identity = False ' identity on a column that is not the key: a plain column here
-            End If
-        End If
+        Dim parts = cols.Select(AddressOf EmitColumn).ToList()
+        If pk IsNot Nothing AndAlso Not cols.Any(Function(c) c.Identity) Then parts.Add(pk)
         Dim o As New List(Of String)(t.Take(open + 1))
-        For Each e In cols.Select(AddressOf EmitColumn).Concat(others)
+        For Each e In parts
             If o.Count > open + 1 Then o.Add(",")
             o.AddRange(e)
         Next
@@ -469,46 +309,21 @@ Public Module TSql
 
     Private Function AlterTable(t As List(Of String)) As List(Of SqlStep)
         Dim result As New List(Of SqlStep)
-        Dim table = t(2), i = 3
-        If Up(At(t, i)) = "WITH" Then i += 2 ' WITH CHECK / WITH NOCHECK
-        Select Case Up(At(t, i))
-            Case "ADD"
-                For Each e In SplitTop(t, i + 1, t.Count)
-                    Dim k = If(Up(e(0)) = "CONSTRAINT", 2, 0)
-                    Dim expr As String
-                    Select Case Up(At(e, k))
-                        Case "DEFAULT" ' ADD CONSTRAINT [DF_x] DEFAULT (expr) FOR [column]
-                            Dim f = e.FindIndex(Function(x) Up(x) = "FOR")
-                            expr = Join(e.GetRange(k + 1, f - k - 1))
-                            If At(e, k + 1) <> "(" Then expr = "(" & expr & ")"
-                            result.Add(New SqlStep With {.Kind = StepKind.SetDefault, .Table = Unquote(table), .Column = Unquote(e(f + 1)), .Sql = expr})
-                        Case "PRIMARY", "UNIQUE", "FOREIGN", "CHECK" ' SQLite cannot add these to a table
-                            result.Add(New SqlStep With {.Kind = StepKind.NoOp})
-                        Case Else
-                            Dim c = ParseColumn(e)
-                            c.Identity = False
-                            c.PrimaryKey = False
-                            Dim notNull = c.NotNull
-                            expr = c.DefaultExpr
-                            ' SQLite adds columns only with constant defaults: a getdate()/newid() default
-                            ' is put into the stored schema afterwards
-                            Dim late = expr IsNot Nothing AndAlso (expr.Contains("strftime(") OrElse expr.Contains("randomblob("))
-                            If late Then c.DefaultExpr = Nothing
-                            If c.DefaultExpr Is Nothing Then c.NotNull = False
-                            result.Add(Make({"ALTER", "TABLE", table, "ADD", "COLUMN"}.Concat(EmitColumn(c)), StepKind.Other))
-                            If late AndAlso notNull Then result.Add(Make({"UPDATE", table, "SET", c.Name, "=", expr}, StepKind.Other))
-                            If late Then result.Add(New SqlStep With {.Kind = StepKind.SetDefault, .Table = Unquote(table), .Column = Unquote(c.Name), .Sql = expr})
-                    End Select
-                Next
-            Case "CHECK", "NOCHECK"
-                result.Add(New SqlStep With {.Kind = StepKind.NoOp})
-            Case Else
-                result.Add(Make(t, StepKind.Other))
-        End Select
+        Dim table = t(2)
+        Dim c = ParseColumn(t.Skip(4).ToList())
+        Dim expr = c.DefaultExpr, notNull = c.NotNull
+        ' SQLite adds columns only with constant defaults: a getdate()/newid() default is put into
+        ' the stored schema afterwards
+        c.Identity = False
+        c.DefaultExpr = Nothing
+        c.NotNull = False
+        result.Add(Make({"ALTER", "TABLE", table, "ADD", "COLUMN"}.Concat(EmitColumn(c)), StepKind.Other))
+        If expr IsNot Nothing AndAlso notNull Then result.Add(Make({"UPDATE", table, "SET", c.Name, "=", expr}, StepKind.Other))
+        If expr IsNot Nothing Then result.Add(New SqlStep With {.Kind = StepKind.SetDefault, .Table = Unquote(table), .Column = Unquote(c.Name), .Sql = expr})
         Return result
     End Function
 
-    ''' <summary>The CREATE TABLE text of a stored table with the default of one column replaced.</summary>
+    ''' <summary>The CREATE TABLE text of a stored table with a default given to one column.</summary>
     Public Function WithDefault(createSql As String, column As String, expr As String) As String
         Dim t = Tokenize(createSql)
         Dim open = t.IndexOf("(")
@@ -516,12 +331,6 @@ Public Module TSql
         Dim parts = SplitTop(t, open + 1, close)
         Dim e = parts.FirstOrDefault(Function(p) Unquote(p(0)).Equals(column, StringComparison.OrdinalIgnoreCase))
         If e Is Nothing Then Throw New ArgumentException("no such column: " & column)
-        Dim d = e.FindIndex(Function(x) Up(x) = "DEFAULT")
-        If d >= 0 Then
-            Dim k = d + 1
-            If At(e, k) = "(" Then k = Matching(e, k) Else If At(e, k) = "-" OrElse At(e, k) = "+" Then k += 1
-            e.RemoveRange(d, k - d + 1)
-        End If
         e.AddRange({"DEFAULT", expr})
         Dim o As New List(Of String)(t.Take(open + 1))
         For Each p In parts
