@@ -43,7 +43,6 @@ Public NotInheritable Class TestDatabase
             If strLine Is Nothing Then Throw New InvalidOperationException("The SQL Server stand-in did not start.")
             If strLine.StartsWith("listening") Then Exit Do
         Loop
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() StopServer()
 
         g_strConnectionString = ConnectionString("PCS_DBC1")
         g_strConnectionStringArticleSortie = ConnectionString("ArticleSortie")
