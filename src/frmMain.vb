@@ -176,8 +176,8 @@ Public Class frmMain
             Application.DoEvents()
             ' Keeps "Completed!" on screen for one second before the waiting form goes away.
             Thread.Sleep(1000)
-            m_frmWatingStatus.Dispose()
             m_frmWatingStatus.Close()
+            m_frmWatingStatus.Dispose()
         End If
     End Sub
 
@@ -271,8 +271,8 @@ Public Class frmMain
             m_frmWatingStatus.lblStatus.Text = "Completed!"
             Application.DoEvents()
             Thread.Sleep(1000)
-            m_frmWatingStatus.Dispose()
             m_frmWatingStatus.Close()
+            m_frmWatingStatus.Dispose()
         End If
     End Sub
 

@@ -25,8 +25,8 @@ Public Class frmWatingStatus
         If clsMethods.ShowMessage("Are you sure you want to stop it?", "Confirm...", True) = Windows.Forms.DialogResult.Yes Then
             ' CancelAsync only sets CancellationPending; the worker must check it and stop itself.
             m_bgWorkerSyncData.CancelAsync()
-            Me.Dispose()
             Me.Close()
+            Me.Dispose()
         End If
 
     End Sub

@@ -216,6 +216,7 @@ Public Class ServiceTests
         Using frm As New frmMain(), ans = ModalAnswerer.Answering(True)
             frm.Show()
             Assert.Equal(4, RefusalsDuring(Sub() frm.btnSendDataList.PerformClick()))
+            Assert.True(frm.Enabled)
         End Using
     End Sub
 

@@ -114,6 +114,7 @@ Public Class WindowsTests
             frm.Show()
             frm.btnPullDataFromGraderMachine.PerformClick()
             Assert.Equal("APPLE", frm.panPrinter.Controls.OfType(Of ucGraderPrinter).First().lblLeftGraderProductCode.Text)
+            Assert.True(frm.Enabled)
         End Using
         Dim dt As DataTable = TestDatabase.Query("PCS_DBC1", "SELECT [LeftBayProductCode], [RightBayProductCode] FROM [xGraderPrinters] ORDER BY [GraderPrinterNo]")
         Assert.Equal({"APPLE", "PEAR", "OLD", "APPLE"}, dt.Rows.Cast(Of DataRow).SelectMany(Function(r) r.ItemArray).Select(Function(o) o.ToString()))
