@@ -5,13 +5,6 @@
 ''' </summary>
 Public Class DataClassTests
 
-    ''' <summary>
-    ''' Adds a printer as frmPrinterAddEdit does.
-    ''' </summary>
-    Private Shared Function AddPrinter(strNo As String, intLeftBay As Integer, intRightBay As Integer, blnActive As Boolean) As Integer
-        Return clsDbxGraderPrinters.Insert(strNo, "127.0.0.1", intLeftBay, "", "", "", "", "", "", intRightBay, "", "", "", "", "", "", blnActive)
-    End Function
-
     Private Shared Function PrinterRow(intID As Integer) As DataRow
         Return TestDatabase.Query("PCS_DBC1", "SELECT * FROM [xGraderPrinters] WHERE [GraderPrinterID] = @ID", "@ID", intID).Rows(0)
     End Function
@@ -23,9 +16,9 @@ Public Class DataClassTests
     <Fact>
     Public Sub PrinterAddListEditAndDeleteRoundTrip()
         TestDatabase.Start()
-        Dim intTen As Integer = AddPrinter("10", 3, 4, True)
-        Dim intTwo As Integer = AddPrinter("2", 1, 2, True)
-        AddPrinter("5", 5, 6, False)
+        Dim intTen As Integer = TestDatabase.AddPrinter("10", 3, 4, True)
+        Dim intTwo As Integer = TestDatabase.AddPrinter("2", 1, 2, True)
+        TestDatabase.AddPrinter("5", 5, 6, False)
 
         Dim dt As DataTable = clsDbxGraderPrinters.GetGraderPrinters()
         Assert.Equal({"2", "10"}, PrinterNos(dt))
@@ -95,7 +88,7 @@ Public Class DataClassTests
         AddProduct("P100", "GALA80", "Gala apples 80 count", "A", 9312345000011, 80, 14)
         AddProduct("P200", "FUJI100", "Fuji apples 100 count", "B", 9312345000028, 100, 21)
         AddProduct("GALA80", "OTHER", "Matched by product code only", "A", 1, 1, 1)
-        Dim intID As Integer = AddPrinter("1", 1, 2, True)
+        Dim intID As Integer = TestDatabase.AddPrinter("1", 1, 2, True)
         clsDbxGraderPrinters.Update(intID, New SqlParameter("@LeftBayProductCode", "GALA80"), New SqlParameter("@RightBayProductCode", "FUJI100"),
                                     New SqlParameter("@RightBayLotNo", "LOT9"))
 
@@ -120,10 +113,10 @@ Public Class DataClassTests
     <Fact>
     Public Sub PrinterSearchMatchesAnyPartOfTheNumberAndIncludesInactiveOnlyWhenAsked()
         TestDatabase.Start()
-        AddPrinter("30", 1, 2, True)
-        AddPrinter("13", 3, 4, False)
-        AddPrinter("3", 5, 6, True)
-        AddPrinter("4", 7, 8, True)
+        TestDatabase.AddPrinter("30", 1, 2, True)
+        TestDatabase.AddPrinter("13", 3, 4, False)
+        TestDatabase.AddPrinter("3", 5, 6, True)
+        TestDatabase.AddPrinter("4", 7, 8, True)
 
         Assert.Equal({"3", "13", "30"}, PrinterNos(clsDbxGraderPrinters.GetGraderPrintersByName("3", False)))
         Assert.Equal({"3", "30"}, PrinterNos(clsDbxGraderPrinters.GetGraderPrintersByName("3")))
@@ -133,9 +126,9 @@ Public Class DataClassTests
     <Fact>
     Public Sub BayUpdatesTouchOnlyTheSideAskedDefaultsReachEveryPrinterAndBadNamesAreWrapped()
         TestDatabase.Start()
-        Dim intFirst As Integer = AddPrinter("1", 1, 2, True)
-        Dim intSecond As Integer = AddPrinter("2", 2, 3, True)
-        Dim intOff As Integer = AddPrinter("3", 5, 6, False)
+        Dim intFirst As Integer = TestDatabase.AddPrinter("1", 1, 2, True)
+        Dim intSecond As Integer = TestDatabase.AddPrinter("2", 2, 3, True)
+        Dim intOff As Integer = TestDatabase.AddPrinter("3", 5, 6, False)
 
         ' As Pull Data writes a grader's article name to bay 2 on both sides.
         clsDbxGraderPrinters.UpdateGraderPrinterByBayNo("2", True, New SqlParameter("@LeftBayProductCode", "GALA80"))

@@ -54,15 +54,6 @@ Public Class ServiceTests
         End Sub
     End Class
 
-    Private Shared Function AddPrinter(strNo As String, blnActive As Boolean) As Integer
-        clsDbxGraderPrinters.Insert(strNo, "127.0.0.1", 1, "", "", "", "", "", "", 2, "", "", "", "", "", "", blnActive)
-        Return CInt(TestDatabase.Query("PCS_DBC1", "SELECT GraderPrinterID FROM xGraderPrinters WHERE GraderPrinterNo = @no", "@no", strNo).Rows(0)(0))
-    End Function
-
-    Private Shared Sub AddOperator()
-        TestDatabase.Query("PCS_DBC1", "INSERT INTO [OPERATOR] (fldOperatorCode, fldOperatorName, fldOperatorMaster, fldOperatorActive, fldOperatorMSAGraderCode) VALUES (@c, @n, 0, 1, @g)", "@c", 7, "@n", "Ann", "@g", "A7")
-    End Sub
-
     ''' <summary>
     ''' Runs the action with the console captured and counts the licence refusals written to it.
     ''' </summary>
@@ -98,9 +89,9 @@ Public Class ServiceTests
     <Fact>
     Public Sub PassTriesTheDownloadFromEachActivePrinterAndLogsTheLicenceRefusal()
         TestDatabase.Start()
-        AddPrinter("1", True)
-        AddPrinter("2", True)
-        AddPrinter("3", False)
+        TestDatabase.AddPrinter("1", 1, 2, True)
+        TestDatabase.AddPrinter("2", 1, 2, True)
+        TestDatabase.AddPrinter("3", 1, 2, False)
         Using svc As New Service()
             svc.PerformProcessData()
 
@@ -200,7 +191,7 @@ Public Class ServiceTests
     <Fact>
     Public Sub ListsAreNotSentWithoutOperatorsOrForAnInactivePrinter()
         TestDatabase.Start()
-        Dim intInactive As Integer = AddPrinter("1", False)
+        Dim intInactive As Integer = TestDatabase.AddPrinter("1", 1, 2, False)
         Assert.Equal(0, RefusalsDuring(Sub() clsPrinterMethods.SendOperatorList("127.0.0.1", clsDbOPERATOR.GetOperatorListForPrinter())))
         Assert.Equal(0, RefusalsDuring(Sub() clsPrinterMethods.SendProductList("127.0.0.1", intInactive)))
     End Sub
@@ -208,10 +199,10 @@ Public Class ServiceTests
     <Fact>
     Public Sub SendDataToAllPrintersSendsBothListsToEachActivePrinter()
         TestDatabase.Start()
-        AddOperator()
-        AddPrinter("1", True)
-        AddPrinter("2", True)
-        AddPrinter("3", False)
+        TestDatabase.AddOperator(7, "Ann", "A7", True)
+        TestDatabase.AddPrinter("1", 1, 2, True)
+        TestDatabase.AddPrinter("2", 1, 2, True)
+        TestDatabase.AddPrinter("3", 1, 2, False)
         Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Using frm As New frmMain(), ans = ModalAnswerer.Answering(True)
             frm.Show()
@@ -223,8 +214,8 @@ Public Class ServiceTests
     <Fact>
     Public Sub SendToPrinterSendsBothListsToThePrinter()
         TestDatabase.Start()
-        AddOperator()
-        Using frm As New frmPrinterAddEdit(AddPrinter("1", True), False, True), ans = ModalAnswerer.Answering(True)
+        TestDatabase.AddOperator(7, "Ann", "A7", True)
+        Using frm As New frmPrinterAddEdit(TestDatabase.AddPrinter("1", 1, 2, True), False, True), ans = ModalAnswerer.Answering(True)
             frm.Show()
             Assert.Equal(2, RefusalsDuring(Sub() frm.btnSendToPrinter.PerformClick()))
             Assert.Single(ans.Messages)
@@ -234,7 +225,7 @@ Public Class ServiceTests
     <Fact>
     Public Sub SaveAndSendSendsTheProductListToTheBaysPrinter()
         TestDatabase.Start()
-        Dim intID As Integer = AddPrinter("1", True)
+        Dim intID As Integer = TestDatabase.AddPrinter("1", 1, 2, True)
         TestDatabase.Query("PCS_DBC1", "INSERT INTO Supplier (fldSupplierCode, fldSupplierActive) VALUES ('S1', 1)")
         TestDatabase.Query("PCS_DBC1", "INSERT INTO CUSTOMER (fldCustomerCode, fldCustomerName, fldCustomerActive) VALUES ('F1', 'Field', 1)")
         TestDatabase.Query("PCS_DBC1", "INSERT INTO xGraderLabels (LabelName, LabelFilePath) VALUES ('L1', '')")

@@ -58,6 +58,18 @@ Public NotInheritable Class TestDatabase
     End Sub
 
     ''' <summary>
+    ''' Adds a printer at 127.0.0.1 as frmPrinterAddEdit does and returns its GraderPrinterID.
+    ''' </summary>
+    Public Shared Function AddPrinter(strNo As String, intLeftBay As Integer, intRightBay As Integer, Optional blnActive As Boolean = True) As Integer
+        Return clsDbxGraderPrinters.Insert(strNo, "127.0.0.1", intLeftBay, "", "", "", "", "", "", intRightBay, "", "", "", "", "", "", blnActive)
+    End Function
+
+    Public Shared Sub AddOperator(intCode As Integer, strName As String, strTag As String, blnActive As Boolean)
+        Query("PCS_DBC1", "INSERT INTO [OPERATOR] ([fldOperatorCode], [fldOperatorName], [fldOperatorMaster], [fldOperatorActive], [fldOperatorMSAGraderCode]) VALUES (@p1, @p2, 0, @p3, @p4)",
+              "@p1", intCode, "@p2", strName, "@p3", blnActive, "@p4", If(CObj(strTag), DBNull.Value))
+    End Sub
+
+    ''' <summary>
     ''' Runs one statement with parameters given as name/value pairs; a query returns its table.
     ''' </summary>
     Public Shared Function Query(strCatalog As String, strSql As String, ParamArray aobjParams() As Object) As DataTable

@@ -13,8 +13,8 @@ Public Class WindowsTests
     <Fact>
     Public Sub PrinterAddRefusesAnEmptyNameThenSavesAndSearchFindsByPartOfTheName()
         TestDatabase.Start()
-        AddPrinter("17", 3, 4, False)
-        AddPrinter("8", 5, 6)
+        TestDatabase.AddPrinter("17", 3, 4, False)
+        TestDatabase.AddPrinter("8", 5, 6)
         Using frmView As New frmPrinterView()
             frmView.Show()
             Using ans = Answering(Of frmPrinterAddEdit)(
@@ -42,7 +42,7 @@ Public Class WindowsTests
     <Fact>
     Public Sub PrinterGridEditButtonSavesChangesAndDeleteButtonRemovesOnlyOnYes()
         TestDatabase.Start()
-        Dim intID As Integer = AddPrinter("1", 1, 2)
+        Dim intID As Integer = TestDatabase.AddPrinter("1", 1, 2)
         Using frmView As New frmPrinterView()
             frmView.Show()
             frmView.btnSearch.PerformClick()
@@ -71,9 +71,9 @@ Public Class WindowsTests
     <Fact>
     Public Sub OperatorSearchFindsByNameOrTagAndEditRefusesATagAnotherOperatorHolds()
         TestDatabase.Start()
-        AddOperator(1, "ANNA SMITH", "TAG-A", True)
-        AddOperator(2, "BEN ANDERS", Nothing, True)
-        AddOperator(3, "OLD HAND", "TAG-X", False)
+        TestDatabase.AddOperator(1, "ANNA SMITH", "TAG-A", True)
+        TestDatabase.AddOperator(2, "BEN ANDERS", Nothing, True)
+        TestDatabase.AddOperator(3, "OLD HAND", "TAG-X", False)
         Using frmView As New frmOperatorView()
             frmView.Show()
             frmView.txtOperatorName.Text = "AN"
@@ -104,8 +104,8 @@ Public Class WindowsTests
     Public Sub PullDataWritesEachGraderArticleToTheBaysNumberedAsItsNumero()
         TestDatabase.Start()
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
-        AddPrinter("1", 1, 2)
-        AddPrinter("2", 3, 1)
+        TestDatabase.AddPrinter("1", 1, 2)
+        TestDatabase.AddPrinter("2", 3, 1)
         TestDatabase.Query("PCS_DBC1", "UPDATE [xGraderPrinters] SET [LeftBayProductCode] = 'OLD'")
         For Each strArticle As String In {"APPLE", "PEAR", ""}
             TestDatabase.Query("ArticleSortie", "INSERT INTO [Sortie] ([Nom_article1]) VALUES (@p1)", "@p1", strArticle)
@@ -125,8 +125,8 @@ Public Class WindowsTests
         TestDatabase.Start()
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         AddLookups()
-        AddPrinter("1", 1, 2)
-        AddPrinter("2", 3, 4, False)
+        TestDatabase.AddPrinter("1", 1, 2)
+        TestDatabase.AddPrinter("2", 3, 4, False)
         Dim twConsole As TextWriter = Console.Out
         Dim swConsole As New StringWriter()
         Console.SetOut(swConsole)
@@ -156,7 +156,7 @@ Public Class WindowsTests
     Public Sub BayInformationFromTheMainWindowIsSavedForItsOwnSideOnly()
         TestDatabase.Start()
         AddLookups()
-        Dim intID As Integer = AddPrinter("1", 1, 2)
+        Dim intID As Integer = TestDatabase.AddPrinter("1", 1, 2)
         g_strDefaultVendorID = "55"
         Using ans = Answering(Of frmBayInformation)(
             Sub(frm)
@@ -236,18 +236,6 @@ Public Class WindowsTests
     End Sub
 
 #Region "Helpers"
-
-    Private Shared Function AddPrinter(strNo As String, intLeftBay As Integer, intRightBay As Integer, Optional blnActive As Boolean = True) As Integer
-        TestDatabase.Query("PCS_DBC1", "INSERT INTO [xGraderPrinters] ([GraderPrinterNo], [GraderPrinterIPAddress], [LeftBayNo], [LeftBayProductCode], [LeftBayFieldID], [LeftBayGrowerID], [LeftBayVendorID], [LeftBayLabelName], " &
-                           "[RightBayNo], [RightBayProductCode], [RightBayFieldID], [RightBayGrowerID], [RightBayVendorID], [RightBayLabelName], [IsActive]) VALUES (@p1, '127.0.0.1', @p2, '', '', '', '', '', @p3, '', '', '', '', '', @p4)",
-                           "@p1", strNo, "@p2", intLeftBay, "@p3", intRightBay, "@p4", blnActive)
-        Return CInt(TestDatabase.Query("PCS_DBC1", "SELECT [GraderPrinterID] FROM [xGraderPrinters] WHERE [GraderPrinterNo] = @p1", "@p1", strNo).Rows(0)(0))
-    End Function
-
-    Private Shared Sub AddOperator(intCode As Integer, strName As String, strTag As String, blnActive As Boolean)
-        TestDatabase.Query("PCS_DBC1", "INSERT INTO [OPERATOR] ([fldOperatorCode], [fldOperatorName], [fldOperatorMaster], [fldOperatorActive], [fldOperatorMSAGraderCode]) VALUES (@p1, @p2, 0, @p3, @p4)",
-                           "@p1", intCode, "@p2", strName, "@p3", blnActive, "@p4", If(CObj(strTag), DBNull.Value))
-    End Sub
 
     ''' <summary>One grower G1, field F1 and label L1 to choose in the bay and default value forms.</summary>
     Private Shared Sub AddLookups()
