@@ -55,11 +55,17 @@ Public Class Form1
         Dim objWinService As New GraderWinService
         ' This loop runs on the UI thread. DoEvents lets the Stop click be handled between passes,
         ' which are spaced by a 1-second sleep.
-        Do While m_blnStart = True
-            objWinService.PerformProcessData()
-            Application.DoEvents()
-            Threading.Thread.Sleep(1000)
-        Loop
+        Button2.Enabled = False
+        m_blnStart = True
+        Try
+            Do While m_blnStart = True
+                objWinService.PerformProcessData()
+                Application.DoEvents()
+                Threading.Thread.Sleep(1000)
+            Loop
+        Finally
+            Button2.Enabled = True
+        End Try
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
