@@ -98,8 +98,8 @@ Public Class GraderWinService
         If m_Timer Is Nothing Then
             Me.m_Timer = New System.Timers.Timer
             Me.m_Timer.Interval = 1000
-            Me.m_Timer.Enabled = True
         End If
+        Me.m_Timer.Enabled = True
         ' A failure to start the time server is only logged, and the service keeps running without
         ' it.
         Try
@@ -114,10 +114,10 @@ Public Class GraderWinService
     ''' </summary>
     Protected Overrides Sub OnStop()
         Try
-            If Not m_Timer Is Nothing Then m_Timer.Enabled = False
             ' The loops check this flag only between items, so the current printer, file or row
             ' still finishes before the work stops.
             m_blnServiceIsStopping = True
+            If Not m_Timer Is Nothing Then m_Timer.Enabled = False
             m_Logging.WriteEvent("Valtatia - Grader Importing Service has been stopped.", EventLogEntryType.Information)
         Catch ex As Exception
             m_Logging.WriteEvent("GraderWinService.OnStop. " & ex.Message, EventLogEntryType.Error)
@@ -267,9 +267,13 @@ Public Class GraderWinService
                         clsMethods.DeleteFile(strFileName)
                     End If
                 Catch ex As Exception
-                    clsMethods.CheckDir(strFailedFolder)
-                    IO.File.Copy(strFileName, strFailedFolder & file.Name, True)
-                    clsMethods.DeleteFile(strFileName)
+                    Try
+                        clsMethods.CheckDir(strFailedFolder)
+                        IO.File.Copy(strFileName, strFailedFolder & file.Name, True)
+                        clsMethods.DeleteFile(strFileName)
+                    Catch exFailed As Exception
+                        m_Logging.WriteEvent("ProcessDownloadedFolder 1. " & exFailed.Message, EventLogEntryType.Error)
+                    End Try
                     m_Logging.WriteEvent("ProcessDownloadedFolder 1. " & ex.Message, EventLogEntryType.Error)
                 End Try
             Next
@@ -340,16 +344,16 @@ Public Class GraderWinService
                     End If
 
                     Dim dtbTRANSACTION As DataTable = clsDbTRANSACTION.GetDataTable(New SqlParameter("@fldTransactionID", strTransactionID))
-                    ' If the transaction already exists, nothing is inserted and the pending row
-                    ' is not marked processed.
+                    ' If the transaction already exists, nothing is inserted, but the pending row
+                    ' is still marked processed.
                     If dtbTRANSACTION.Rows.Count = 0 Then
                         clsDbTRANSACTION.InsertTransaction(CLng(strTransactionID), strProductCode, strGradeCode, True, "", dPackedOn, intExpiryOffset, dBestBeforeDate, 1, 0, False, CShort(strOperatorCode), True, strTransactionPC, BatchID, strGrowerID, strFieldID, strLotNo)
-                        'Update GraderPendingTransaction
-                        Dim paramInfoList As New List(Of SqlParameter)
-                        paramInfoList.Add(New SqlParameter("@IsProcessed", True))
-                        paramInfoList.Add(New SqlParameter("@DateProcessed", Now))
-                        clsDbxGraderPendingTransactions.Update(gGraderTransactionID, paramInfoList.ToArray())
                     End If
+                    'Update GraderPendingTransaction
+                    Dim paramInfoList As New List(Of SqlParameter)
+                    paramInfoList.Add(New SqlParameter("@IsProcessed", True))
+                    paramInfoList.Add(New SqlParameter("@DateProcessed", Now))
+                    clsDbxGraderPendingTransactions.Update(gGraderTransactionID, paramInfoList.ToArray())
                 Catch ex As Exception
                     If intNoOfRetries > -1 Then
                         ' Each failure adds one to NoOfRetries and stamps DateFailed. For example,
@@ -370,9 +374,9 @@ Public Class GraderWinService
 
     Private Sub m_Timer_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles m_Timer.Elapsed
         Try
-            ' The timer is off while a run is in progress and is turned back on in Finally. A long
-            ' run therefore never overlaps the next one-second tick, and an exception cannot leave
-            ' the timer stopped.
+            ' The timer is off while a run is in progress and is turned back on in Finally unless
+            ' the service is stopping. A long run therefore never overlaps the next one-second
+            ' tick, and an exception cannot leave the timer stopped.
             Me.m_Timer.Enabled = False
             Dim blnCanProcessData As Boolean = False
             If m_ScheduleType = Valtatia.PCSGraderInterface.clsSettings.SyncScheduleType.Interval Then
@@ -381,14 +385,14 @@ Public Class GraderWinService
                 If m_intScheduleIntervalInMinute = 0 Then
                     blnCanProcessData = True
                 Else
-                    Dim dLastSynced As DateTime = DateTime.Parse(g_AppSettings.LastSynced)
+                    Dim dLastSynced As DateTime = DateTime.ParseExact(g_AppSettings.LastSynced, "dd/MM/yyyy hh:mm:ss tt", Nothing)
                     If (DateTime.Now - dLastSynced).TotalMinutes >= m_intScheduleIntervalInMinute Then
                         blnCanProcessData = True
                     End If
                 End If
             ElseIf m_ScheduleType = Valtatia.PCSGraderInterface.clsSettings.SyncScheduleType.Schedule Then
                 Dim strCurrentTime As String = DateTime.Now.ToString("hh:mm tt")
-                Dim dLastSynced As DateTime = DateTime.Parse(g_AppSettings.LastSynced)
+                Dim dLastSynced As DateTime = DateTime.ParseExact(g_AppSettings.LastSynced, "dd/MM/yyyy hh:mm:ss tt", Nothing)
                 ' Fires at most once per day: the formatted time must equal ScheduleTime exactly,
                 ' so ScheduleTime has to be in "hh:mm tt" form such as "07:30 AM". LastSynced must
                 ' fall on an earlier day, and it is rewritten after each run, so the other ticks
@@ -404,7 +408,7 @@ Public Class GraderWinService
         Catch ex As Exception
             m_Logging.WriteEvent("m_Timer_Elapsed. " & ex.Message, EventLogEntryType.Error)
         Finally
-            Me.m_Timer.Enabled = True
+            Me.m_Timer.Enabled = Not CBool(m_blnServiceIsStopping)
         End Try
     End Sub
 
