@@ -915,13 +915,14 @@ Partial Friend NotInheritable Class clsDbPRODUCT
 
     'Allows only column names, brackets, commas, dots and ASC/DESC in an ORDER BY clause
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern allows letters, digits, underscore, whitespace, square brackets, commas and
-        ' dots. ASC and DESC pass as ordinary words. "[fldProductDescription] DESC,
+        ' The pattern allows a comma-separated list of column names, each plain, bracketed or
+        ' dotted, and each optionally followed by ASC or DESC. "[fldProductDescription] DESC,
         ' fldProductCode" passes. "fldProductPrice - 1" fails on the minus sign, and
-        ' "LEN(fldProductCode)" fails on the parentheses. Only the characters are checked, so an
+        ' "LEN(fldProductCode)" fails on the parentheses. Only the form is checked, so an
         ' unknown column name passes here and fails at the server. Nothing skips the test, and an
         ' empty string matches the pattern, so both are returned unchanged.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then _
+        Const strItem As String = "(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*"
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^\s*(?:" & strItem & "(?:,\s*" & strItem & ")*)?$", RegexOptions.IgnoreCase) Then _
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         ' The text is returned unchanged, neither quoted nor rewritten, and callers place it
         ' directly after ORDER BY.
