@@ -670,11 +670,12 @@ Partial Friend NotInheritable Class clsDbPRODUCT
         If strOrderBy Is Nothing Then
             Return
         End If
-        ' Allows word characters (Unicode letters, digits and underscore), brackets, dots, commas
-        ' and whitespace. So "[fldProductCode] DESC, fldSpecieCode" passes, while text containing
-        ' ';', quotes, parentheses or '-' fails. Column names are not checked against the table;
-        ' an unknown one fails at the server.
-        If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]*$") Then
+        ' Allows a comma-separated list of column names (word characters, or bracketed names, joined
+        ' by dots), each optionally followed by ASC or DESC. So "[fldProductCode] DESC, fldSpecieCode"
+        ' passes, while text containing ';', quotes, parentheses, '-' or other extra words fails.
+        ' Column names are not checked against the table; an unknown one fails at the server.
+        Dim strItem As String = "(\[[\w\s]+\]|\w+)(\.(\[[\w\s]+\]|\w+))*(\s+(ASC|DESC))?"
+        If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*(" & strItem & "(\s*,\s*" & strItem & ")*)?\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
     End Sub
