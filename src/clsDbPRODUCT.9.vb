@@ -352,12 +352,17 @@ Partial Friend NotInheritable Class clsDbPRODUCT
         Dim strSelect As String
 
         Try
-            ' The ORDER BY text is joined straight into the SQL, so it may contain only word
-            ' characters, whitespace, square brackets, commas and dots. "[fldProductDescription]
-            ' DESC, fldProductCode" passes, while any quote, semicolon, parenthesis or hyphen is
-            ' rejected. Nothing or an empty string passes the check but leaves ORDER BY with no
-            ' expression, so the query fails. The rejection is caught below and wrapped again.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then _
+            ' The ORDER BY text is joined straight into the SQL, so it may contain only a
+            ' comma-separated list of column names, plain, bracketed or dotted, each optionally
+            ' followed by ASC or DESC. "[fldProductDescription]
+            ' DESC, fldProductCode" passes, while any quote, semicolon, parenthesis, hyphen or
+            ' other word is rejected. Nothing or an empty string passes the check but leaves
+            ' ORDER BY with no expression, so the query fails. The rejection is caught below
+            ' and wrapped again.
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, _
+                    "^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?" & _
+                    "(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$", _
+                    RegexOptions.IgnoreCase) Then _
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
             strSelect = "SELECT [fldProductCode], [fldProductEANBarcode], [fldProductGeneralStatement], [fldProductDescription], [fldProductFixWeight], [fldProductMinWeight], [fldProductMaxWeight], [fldProductMSAGrade], [fldProductHungStyle], [fldMSAGrillGradeID], [fldMSACornGradeID], [fldMSARoastGradeID], [fldMSAStirFryGradeID], [fldMSASlowCookGradeID], [fldMSAThinSliceGradeID], [fldProductActive], [fldProductEnterPieces], [fldProductPrice], [fldProductUseExpiry], [fldProductTareWeight], [fldProductTypeID], [fldProductTax], [fldProductWeightBase], [fldSpecieCode], [fldProductPackage], [fldProductGrade], [fldProductAccountingCode], [fldProductMinLevel], [fldProductValue], [fldProductLevel], [fldProductPieces], [fldProductLevelWeight], [fldProductMaxLevel2], [fldProductLastWarning], [fldProductTriger], [fldProductLastPrint], [fldProductLevelDays2], [fldProductLevelDays], [fldProductMaxLevel], [fldProductMinLevel2], [fldProductPicked], [fldProductShelfSize], [fldProductCounter], [fldProductLocationID], [fldProductCustCode], [fldProductNonInventory], [fldProductPackets], [fldProductPacked], [fldProductNutritionAllergens], [fldProductNutritionIngredients], [fldProductNutritionPotassium], [fldProductNutritionSodium], [fldProductNutritionSugars], [fldProductNutritionCarbTotal], [fldProductNutritionFat], [fldProductNutritionProtein], [fldProductNutritionEnergy], [fldProductNutritionSize], [fldProductNutritionServes], [fldProductCategoryID], [fldProductNutritionFatTotal], [fldProductPackedWeight], [fldPriceRetailCost], [fldPriceRetailPrice1], [fldPriceRetailPrice2], [fldPriceRetailPrice3], [fldPriceRetailPrice4], [fldPriceRetailPrice5], [fldPriceRetailPrice6], [fldProductRetailReadyDescription], [fldProductRetailReadyPackage], [fldProductPickedTarget], [fldProductPickedTargetWeight], [fldProductRetailReadyFixWeight], [fldPriceRetailPrice7], [fldPriceRetailPrice8], [fldPriceRetailPrice9], [fldPriceRetailPrice10], [fldProductPiecesDependent], [fldProductHideReplenishment], [fldProductWarningDays], [fldProductFrozen], [fldProductExport], [fldMSAYakinikuGradeID], [fldMSAShabuShabuGradeID], [ProductIsSynch], [ProductLabel] FROM [PRODUCT] ORDER BY " & strOrderBy
