@@ -6,11 +6,12 @@ Partial Friend NotInheritable Class clsDbSortie
     ''' cannot be sent as a parameter.
     ''' </summary>
     Private Shared Sub ValidateOrderBy(ByVal strOrderBy As String)
-        ' Only word characters, whitespace, square brackets, commas and periods are allowed.
+        ' Each comma-separated item must be a column name, plain or in square brackets and
+        ' optionally qualified with periods, followed by an optional ASC or DESC.
         ' "[Numero] DESC, [Nom_article1]" passes, while anything with a quote, semicolon,
         ' parenthesis or hyphen throws. Nothing skips the check entirely, and an empty string
         ' matches the pattern.
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*((\[\w+\]|\w+)(\.(\[\w+\]|\w+))*(\s+(ASC|DESC))?(\s*,\s*(\[\w+\]|\w+)(\.(\[\w+\]|\w+))*(\s+(ASC|DESC))?)*)?\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
     End Sub
@@ -103,7 +104,7 @@ Partial Friend NotInheritable Class clsDbSortie
             ' connection is opened.
             ValidateOrderBy(strOrderBy)
             ' ORDER BY has to follow WHERE in the statement, so it is appended last.
-            lstrSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then lstrSQL &= " ORDER BY " & strOrderBy
             Using lcnPrimary As New SqlConnection(g_strConnectionStringArticleSortie)
                 lcnPrimary.Open()
                 Using lcmPrimary As New SqlCommand(lstrSQL, lcnPrimary)
@@ -210,7 +211,7 @@ Partial Friend NotInheritable Class clsDbSortie
             ' The sort text is validated after the filter is built and before the connection
             ' opens.
             ValidateOrderBy(strOrderBy)
-            lstrSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then lstrSQL &= " ORDER BY " & strOrderBy
             Using lcnPrimary As New SqlConnection(g_strConnectionStringArticleSortie)
                 lcnPrimary.Open()
                 Using lcmPrimary As New SqlCommand(lstrSQL, lcnPrimary)
@@ -283,7 +284,7 @@ Partial Friend NotInheritable Class clsDbSortie
                 "[Nom_article11], [Nom_article12], [Nom_article13], [Nom_article14], " & _
                 "[Nom_article15], [Nom_article16], [Nom_article17], [Nom_article18], " & _
                 "[Nom_article19], [Nom_article20] FROM [Sortie] WHERE [Numero] = @" & _
-                "Numero ORDER BY " & strOrderBy
+                "Numero" & If(Not String.IsNullOrWhiteSpace(strOrderBy), " ORDER BY " & strOrderBy, "")
 
             Using lcnPrimary As New SqlConnection(g_strConnectionStringArticleSortie)
                 lcnPrimary.Open()
