@@ -515,7 +515,8 @@ Partial Friend NotInheritable Class clsDbTRANSACTION
         Dim dtTRANSACTION As clsDtTRANSACTION
         Try
             ' only column names, brackets, commas and sort directions are allowed in the sort order
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then
+            Dim strSortTerm As String = "(\[?\w+\]?\.)*\[?\w+\]?(\s+(ASC|DESC))?"
+            If Not Regex.IsMatch(strOrderBy, "^\s*" & strSortTerm & "\s*(,\s*" & strSortTerm & "\s*)*$", RegexOptions.IgnoreCase) Then
                 ' Column names are not checked here. An unknown column makes SQL Server raise an
                 ' error, which is wrapped below.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
