@@ -20,6 +20,26 @@ Partial Friend NotInheritable Class clsDbTRANSACTION
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
         Next
+        For Each strItem As String In strOrderBy.Split(","c)
+            ' Each item is one column name, optionally followed by ASC or DESC. A name part that
+            ' uses brackets must start with '[' and end with ']', with no other bracket inside.
+            Dim astrWords() As String = strItem.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            Dim blnValid As Boolean = astrWords.Length <= 1 OrElse (astrWords.Length = 2 AndAlso _
+                (String.Equals(astrWords(1), "ASC", StringComparison.OrdinalIgnoreCase) OrElse _
+                 String.Equals(astrWords(1), "DESC", StringComparison.OrdinalIgnoreCase)))
+            If blnValid AndAlso astrWords.Length > 0 Then
+                For Each strPart As String In astrWords(0).Split("."c)
+                    If strPart.IndexOfAny("[]".ToCharArray()) >= 0 AndAlso _
+                        Not (strPart.Length >= 2 AndAlso strPart.StartsWith("[") AndAlso strPart.EndsWith("]") AndAlso _
+                             strPart.IndexOfAny("[]".ToCharArray(), 1, strPart.Length - 2) < 0) Then
+                        blnValid = False
+                    End If
+                Next
+            End If
+            If Not blnValid Then
+                Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+            End If
+        Next
         Return strOrderBy
     End Function
 
