@@ -196,8 +196,9 @@ Partial Friend NotInheritable Class clsDbTRANSACTION
     ' elsewhere.
     Try
       ' This is the same statement as in the other overloads with fldTransactionID added first to
-      ' both lists. Keep all three INSERT texts in step when the table changes.
-      Dim strINSERT As String = "INSERT INTO [TRANSACTION] " & _
+      ' both lists, wrapped in IDENTITY_INSERT ON/OFF so the explicit value is accepted. Keep all
+      ' three INSERT texts in step when the table changes.
+      Dim strINSERT As String = "SET IDENTITY_INSERT [TRANSACTION] ON; INSERT INTO [TRANSACTION] " & _
                                 "([fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], " & _
                                 "[fldTransactionDateTime], [fldTransactionExpiryOffset], [fldTransactionExpiryDate], " & _
                                 "[fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], " & _
@@ -211,7 +212,7 @@ Partial Friend NotInheritable Class clsDbTRANSACTION
                                 "@fldTransactionCarton, @fldProductEAN, @fldTransactionStateID, @fldTransactionSold, @fldTransactionPC, " & _
                                 "@fldBatchID, @fldTrasnactionMark, @fldTrasnactionNote, " & _
                                 "@fldTransactionSupplier, @fldTransactionTareWeight, @fldTransactionPrice, @fldTransactionCustomer, " & _
-                                "@fldExternalSerial, @fldTransactionLot)"
+                                "@fldExternalSerial, @fldTransactionLot); SET IDENTITY_INSERT [TRANSACTION] OFF"
 
       'Open connection
       Using scConnection As New SqlClient.SqlConnection(g_strConnectionString)
