@@ -156,11 +156,12 @@ Partial Friend NotInheritable Class clsDbxGraderPendingTransactions
       For Each spParam As SqlParameter In aspParams
         If Not spParam.ParameterName.StartsWith("@") Then
           Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
+        ElseIf TypeOf spParam.Value Is DBNull Then
+          ' "= NULL" matches no row under the default ANSI_NULLS setting, so IS NULL is used.
+          aList.Add("[" & spParam.ParameterName.Trim("@"c) & "] IS NULL")
         ElseIf TypeOf spParam.Value Is String Then
           aList.Add("[" & spParam.ParameterName.Trim("@"c) & "] LIKE " & spParam.ParameterName)
         Else
-          ' A DBNull value lands here, and "= NULL" matches no row under the default ANSI_NULLS
-          ' setting.
           aList.Add("[" & spParam.ParameterName.Trim("@"c) & "] = " & spParam.ParameterName)
         End If
       Next spParam
