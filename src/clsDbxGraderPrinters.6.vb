@@ -401,11 +401,11 @@ Partial Friend NotInheritable Class clsDbxGraderPrinters
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDbxGraderPrinters.clsDtxGraderPrinters
         Try
-            ' Accepts only word characters, square brackets, dots, whitespace and commas, so
-            ' "[LeftBayNo], GraderPrinterNo DESC" passes but any quote, semicolon or parenthesis
-            ' is rejected. Nothing or an empty string becomes "", which fails because at least one
-            ' character is required.
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\.\s,]+$") Then
+            ' Accepts only a comma-separated list of column names, each optionally followed by ASC
+            ' or DESC, so "[LeftBayNo], GraderPrinterNo DESC" passes but any quote, semicolon,
+            ' parenthesis or extra word is rejected. Nothing or an empty string becomes "", which
+            ' fails because at least one column name is required.
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
                 ' This is thrown inside the Try block, so callers receive it as the InnerException
                 ' of an ApplicationException.
                 Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
@@ -518,7 +518,7 @@ Partial Friend NotInheritable Class clsDbxGraderPrinters
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbxGraderPrinters.clsDtxGraderPrinters
         Try
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\.\s,]+$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
                 Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             End If
 
@@ -652,7 +652,7 @@ Partial Friend NotInheritable Class clsDbxGraderPrinters
     ''' </summary>
     Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbxGraderPrinters.clsDtxGraderPrinters
         Try
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\.\s,]+$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
                 Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             End If
 
@@ -771,7 +771,7 @@ Partial Friend NotInheritable Class clsDbxGraderPrinters
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal intGraderPrinterID As Integer) As clsDbxGraderPrinters.clsDtxGraderPrinters
         Try
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\.\s,]+$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
                 Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             End If
 
