@@ -61,6 +61,11 @@ Public Class clsMethods
                     Total2 = Total2 - 1
                     If Total2 <= 0 Then Exit While
                 Next c
+                If c = 0 Then
+                    ' No break char in the window, so the row is cut at the limit.
+                    c = intMaxLineLength
+                    tArray(i) = Mid(strData, 1, c)
+                End If
                 i = i + 1
                 ' c is the break position, so the next row starts just after the break char.
                 strData = Mid(strData, c + 1)
@@ -206,8 +211,8 @@ Public Class clsMethods
     ''' console and returns, so the caller sees no error.
     ''' </summary>
     Public Shared Sub FtpFileUpload(strSrcFilePath As String, strDestinationFolderPath As String, strDestinationFileName As String, strHostName As String, objNetworkCredential As NetworkCredential)
+        Dim ftp As Chilkat.Ftp2 = Nothing
         Try
-            Dim ftp As Chilkat.Ftp2
 
             Dim unlocked As Boolean = False
 
@@ -242,10 +247,10 @@ Public Class clsMethods
                 Console.WriteLine(ftp.LastErrorText)
                 Return
             End If
-
-            unlocked = ftp.Disconnect()
         Catch ex As Exception
             Throw ex
+        Finally
+            If ftp IsNot Nothing Then ftp.Disconnect()
         End Try
     End Sub
 
@@ -254,8 +259,8 @@ Public Class clsMethods
     ''' server. Every failure before the listing throws to the caller.
     ''' </summary>
     Public Shared Sub FtpFilesDownloadMatchingPattern(strSrcFolderPath As String, strDestinationFolderPath As String, strPattern As String, strHostName As String, objNetworkCredential As NetworkCredential)
+        Dim ftp As Chilkat.Ftp2 = Nothing
         Try
-            Dim ftp As Chilkat.Ftp2
 
             Dim unlocked As Boolean = False
 
@@ -305,10 +310,10 @@ Public Class clsMethods
                     End If
                 Next
             End If
-
-            unlocked = ftp.Disconnect()
         Catch ex As Exception
             Throw ex
+        Finally
+            If ftp IsNot Nothing Then ftp.Disconnect()
         End Try
     End Sub
 
