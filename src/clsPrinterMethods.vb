@@ -26,7 +26,7 @@ Public Class clsPrinterMethods
     Public Shared Sub SendOperatorList(strPrinterIPAddress As String, dtOperator As DataTable)
         Dim strServerFolderPath As String = m_constStrAppPath
         ' Adding a GUID to the temp name gives each call a distinct local file.
-        Dim strTempOperatorListFilePath As String = System.IO.Path.GetTempFileName() & System.Guid.NewGuid().ToString() & ".txt"
+        Dim strTempOperatorListFilePath As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.Guid.NewGuid().ToString() & ".txt")
         ' With no operators nothing is uploaded, so the printer keeps its previous list.
         If dtOperator.Rows.Count > 0 Then
             ' Pipe-delimited with no header, in the format ExportDataTableToCSVString writes.
@@ -40,7 +40,7 @@ Public Class clsPrinterMethods
 
     Public Shared Sub SendProductList(strPrinterIPAddress As String, intPrinterID As Integer)
         Dim strServerFolderPath As String = m_constStrAppPath
-        Dim strTempProductListFilePath As String = System.IO.Path.GetTempFileName() & System.Guid.NewGuid().ToString() & ".txt"
+        Dim strTempProductListFilePath As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.Guid.NewGuid().ToString() & ".txt")
         Dim dtProduct As DataTable = clsDbPRODUCT.GetProductForSendingData(intPrinterID)
         ' Only the first row is adjusted before export, so this printer's product data is expected
         ' there.
