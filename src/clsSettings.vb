@@ -49,8 +49,8 @@ Public Class clsSettings
 
 
     ''' <summary>
-    ''' FileMode.Create truncates an existing file. Any failure is caught and the call returns
-    ''' normally, so a caller cannot tell whether the file was written.
+    ''' FileMode.Create truncates an existing file. Any failure is passed on to the caller, so a
+    ''' caller can tell whether the file was written.
     ''' </summary>
     Public Sub SaveSettings()
         Try
@@ -64,6 +64,7 @@ Public Class clsSettings
                 fs.Close()
             End Using
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Public Shared Sub SaveSettings(ByVal objSettings As clsSettings)
@@ -78,6 +79,7 @@ Public Class clsSettings
                 fs.Close()
             End Using
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
@@ -94,6 +96,7 @@ Public Class clsSettings
                 fs.Close()
             End Using
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Public Shared Sub SaveSettings(ByVal objSettings As clsSettings, ByVal strPath As String)
@@ -108,6 +111,7 @@ Public Class clsSettings
                 fs.Close()
             End Using
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
@@ -122,9 +126,8 @@ Public Class clsSettings
             If Not f.Directory.Exists Then f.Directory.Create()
 
             If f.Exists Then
-                ' This FileStream overload opens for read and write, so a file the process may
-                ' only read fails here and loads as defaults.
-                Using fs As New IO.FileStream(f.FullName, IO.FileMode.Open)
+                ' Opened for read only, so a file the process may only read still loads.
+                Using fs As New IO.FileStream(f.FullName, IO.FileMode.Open, IO.FileAccess.Read)
                     Dim xSer As New Xml.Serialization.XmlSerializer(GetType(clsSettings))
                     Dim objSettings As clsSettings = CType(xSer.Deserialize(fs), clsSettings)
                     fs.Close()
@@ -149,7 +152,7 @@ Public Class clsSettings
             If Not f.Directory.Exists Then f.Directory.Create()
 
             If f.Exists Then
-                Using fs As New IO.FileStream(f.FullName, IO.FileMode.Open)
+                Using fs As New IO.FileStream(f.FullName, IO.FileMode.Open, IO.FileAccess.Read)
                     Dim xSer As New Xml.Serialization.XmlSerializer(GetType(clsSettings))
                     Dim objSettings As clsSettings = CType(xSer.Deserialize(fs), clsSettings)
                     fs.Close()

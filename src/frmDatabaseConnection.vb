@@ -64,8 +64,12 @@ Public Class frmDatabaseConnection
                 g_AppSettings.SQLConnectionStringArticleSortie = strConnectionString
                 g_strConnectionStringArticleSortie = strConnectionString
             End If
-            g_AppSettings.SaveSettings()
-            Me.DialogResult = Windows.Forms.DialogResult.Yes
+            Try
+                g_AppSettings.SaveSettings()
+                Me.DialogResult = Windows.Forms.DialogResult.Yes
+            Catch ex As Exception
+                clsMethods.ShowMessage(ex.Message, "Error", False)
+            End Try
         Else
             clsMethods.ShowMessage("Unable to connect to the database!" & vbCrLf & vbCrLf & "Please check the connection details.", "Error", False)
         End If

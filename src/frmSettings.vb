@@ -73,9 +73,13 @@ Public Class frmSettings
             g_strDefaultVendorID = strVendorID
             g_AppSettings.DefaultVendorID = g_strDefaultVendorID
             g_AppSettings.TimeServerPort = CInt(strTimeServerPort)
-            g_AppSettings.SaveSettings()
-            clsMethods.ShowMessage("Saved Successfully!", "Information", False)
-            Close()
+            Try
+                g_AppSettings.SaveSettings()
+                clsMethods.ShowMessage("Saved Successfully!", "Information", False)
+                Close()
+            Catch ex As Exception
+                clsMethods.ShowMessage(ex.Message, "Error", False)
+            End Try
         End If
     End Sub
 
