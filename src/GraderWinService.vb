@@ -118,6 +118,7 @@ Public Class GraderWinService
             ' still finishes before the work stops.
             m_blnServiceIsStopping = True
             If Not m_Timer Is Nothing Then m_Timer.Enabled = False
+            If Not m_tsTimeServer Is Nothing Then m_tsTimeServer.Dispose()
             m_Logging.WriteEvent("Valtatia - Grader Importing Service has been stopped.", EventLogEntryType.Information)
         Catch ex As Exception
             m_Logging.WriteEvent("GraderWinService.OnStop. " & ex.Message, EventLogEntryType.Error)

@@ -1,6 +1,7 @@
 Imports System.Net
 Imports System.Net.Sockets
 Public Class clsTimeServer
+    Implements IDisposable
 
     Dim m_ucListener As UdpClient
     Dim m_ucSender As UdpClient
@@ -52,6 +53,11 @@ Public Class clsTimeServer
         Catch
         End Try
 
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_ucListener.Close()
+        m_ucSender.Close()
     End Sub
 
 End Class
