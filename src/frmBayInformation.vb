@@ -143,6 +143,7 @@ Public Class frmBayInformation
             Catch ex As Exception
                 clsMethods.ShowMessage(ex.Message, "Error", False)
             Finally
+                lblPleaseWait.Visible = False
                 Application.DoEvents()
             End Try
         End If
