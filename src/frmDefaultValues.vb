@@ -164,6 +164,8 @@ Public Class frmDefaultValues
 
         Catch ex As Exception
             clsMethods.ShowMessage(ex.Message, "Error", False)
+        Finally
+            lblPleaseWait.Visible = False
         End Try
     End Sub
 
@@ -202,6 +204,12 @@ Public Class frmDefaultValues
 
     Private Sub bgWorkerSendToPrinter_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bgWorkerSendToPrinter.RunWorkerCompleted
         If Not m_frmWatingStatus Is Nothing Then
+            If e.Error IsNot Nothing Then
+                m_frmWatingStatus.Close()
+                m_frmWatingStatus.Dispose()
+                clsMethods.ShowMessage(e.Error.Message, "Error", False)
+                Return
+            End If
             m_frmWatingStatus.progressBar.Value = 100
             m_frmWatingStatus.lblStatus.Text = "Completed!"
             System.Windows.Forms.Application.DoEvents()
