@@ -7,6 +7,7 @@ Public Class frmPrinterAddEdit
     ''' </summary>
     Private Sub SavePrinterSetting(ByVal blnSlient As Boolean)
         Try
+            m_blnSaved = False
 
             Dim strPrinterNo As String = Me.txtPrinterName.Text.Trim
             Dim strPrinterIPAddress As String = Me.txtPrinterIPAdderss.Text.Trim
@@ -46,6 +47,7 @@ Public Class frmPrinterAddEdit
 
                 clsDbxGraderPrinters.Update(m_intGraderPrinterID, lstPara.ToArray)
             End If
+            m_blnSaved = True
             If blnSlient = False Then
                 clsMethods.ShowMessage("Saved Successfully!", "Information", False)
                 ' Setting DialogResult closes the modal dialog and tells the caller the save
@@ -58,6 +60,7 @@ Public Class frmPrinterAddEdit
         End Try
     End Sub
     Private m_blnIsAddNew As Boolean = True
+    Private m_blnSaved As Boolean = False
     ''' <summary>
     ''' Stays -1 when adding, since the row has no ID until it is inserted.
     ''' </summary>
@@ -156,6 +159,7 @@ Public Class frmPrinterAddEdit
                 ' hides the success message and keeps the form open; validation and error messages
                 ' still appear.
                 SavePrinterSetting(True)
+                If Not m_blnSaved Then Return
                 Me.lblPleaseWait.Text = "Please Wait..."
                 Me.lblPleaseWait.Visible = True
                 ' Ping blocks the UI thread, so the label is painted before it runs.
@@ -166,10 +170,11 @@ Public Class frmPrinterAddEdit
                     Dim tbl As DataTable = clsDbOPERATOR.GetOperatorListForPrinter()
                     clsPrinterMethods.SendOperatorList(strIPAddress, tbl)
                     clsPrinterMethods.SendProductList(strIPAddress, m_intGraderPrinterID)
+                    Me.lblPleaseWait.Text = "Done!"
                 Else
                     clsMethods.ShowMessage("Unable to connect to the printer. " & vbCrLf & vbCrLf & "Please check the IP Address or Network", "Error", False)
+                    Me.lblPleaseWait.Visible = False
                 End If
-                Me.lblPleaseWait.Text = "Done!"
             Catch ex As Exception
                 clsMethods.ShowMessage(ex.Message, "Error", False)
             Finally
