@@ -86,9 +86,9 @@ Public Class frmProductView
 
     Private Sub dgMain_ClickCellButton(sender As Object, e As Infragistics.Win.UltraWinGrid.CellEventArgs) Handles dgMain.ClickCellButton
         Dim r As UltraGridRow = e.Cell.Row
-        Dim strProductCode As String = r.Cells("fldProductCode").Value
-        Dim strProductDescription As String = r.Cells("fldProductDescription").Value
-        Dim strProductSize As String = r.Cells("fldProductPieces").Value
+        Dim strProductCode As String = Convert.ToString(r.Cells("fldProductCode").Value)
+        Dim strProductDescription As String = Convert.ToString(r.Cells("fldProductDescription").Value)
+        Dim strProductSize As String = Convert.ToString(r.Cells("fldProductPieces").Value)
 
         ' Cell values are read for every cell button, but only colSelect acts on them.
         Select Case e.Cell.Column.Key
