@@ -346,11 +346,11 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
   Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtCUSTOMER
     Dim objDt As clsDtCUSTOMER
     Try
-      ' Only word characters, square brackets, whitespace, commas and dots pass. So
-      ' "[fldCustomerName] DESC, fldCustomerID" is accepted, while quotes, semicolons,
-      ' parentheses and hyphens are rejected. Nothing and the empty string both fail, since the
-      ' pattern needs at least one character.
-      If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
+      ' Only column names, each optionally followed by ASC or DESC and separated by commas,
+      ' pass. So "[fldCustomerName] DESC, fldCustomerID" is accepted, while quotes, semicolons,
+      ' parentheses, hyphens and other words are rejected. Nothing and the empty string both
+      ' fail, since the pattern needs at least one column.
+      If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
       Dim strSQL As String = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [CUSTOMER] ORDER BY " & strOrderBy
       Using scConnection As New SqlClient.SqlConnection(g_strConnectionString)
         scConnection.Open()
@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
       ' The order by text is checked against the same pattern as the unfiltered sort. This
       ' happens before the connection is opened, so a rejected clause never reaches the
       ' database. The WHERE filters come first, then ORDER BY.
-      If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
+      If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
       strSQL = strSQL & " ORDER BY " & strOrderBy
 
       Using scConnection As New SqlClient.SqlConnection(g_strConnectionString)

@@ -373,9 +373,10 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
 	End Function
 
 	''' <summary>
-	''' The sort text is pasted into the SQL, so it may hold only word characters, brackets,
-	''' whitespace, commas and dots. For example, "[fldCustomerName] DESC, fldCustomerCode" passes,
-	''' while text with quotes, semicolons or parentheses is rejected. Column names are not checked
+	''' The sort text is pasted into the SQL, so it may hold only column names, each optionally
+	''' followed by ASC or DESC and separated by commas. For example, "[fldCustomerName] DESC,
+	''' fldCustomerCode" passes, while text with quotes, semicolons, parentheses or other words is
+	''' rejected. Column names are not checked
 	''' here, so an unknown one fails at the server. Empty text fails the check and Nothing makes
 	''' Regex throw; both reach the caller wrapped in ApplicationException.
 	''' </summary>
@@ -391,7 +392,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
 			Dim strSQL As String
 
 			' Validate the sort order
-			If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then _
+			If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then _
 				Throw New ArgumentException("Invalid sort order: " & strOrderBy)
 
 			' Build the sql string
@@ -557,7 +558,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
 			End If
 
 			' Validate the sort order
-			If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then _
+			If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then _
 				Throw New ArgumentException("Invalid sort order: " & strOrderBy)
 			
 			' ORDER BY must follow the WHERE clause in SQL. Rejected sort text throws before any
@@ -733,7 +734,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
 			End If
 
 			' Validate the sort order
-			If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then _
+			If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then _
 				Throw New ArgumentException("Invalid sort order: " & strOrderBy)
 			
 			' ORDER BY must follow the WHERE clause in SQL.
@@ -831,7 +832,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
 			Dim strSQL As String
 
 			' Validate the sort order
-			If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then _
+			If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then _
 				Throw New ArgumentException("Invalid sort order: " & strOrderBy)
 
 			' Build the sql string
@@ -931,7 +932,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
 			Dim strSQL As String
 
 			' Validate the sort order
-			If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then _
+			If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then _
 				Throw New ArgumentException("Invalid sort order: " & strOrderBy)
 
 			' Build the sql string

@@ -4,14 +4,14 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
 
     ''' <summary>
     ''' Guards the ORDER BY text, which is joined into the SQL as text rather than sent as a
-    ''' parameter. Only word characters, square brackets, whitespace, commas and dots pass. So
-    ''' "[fldCustomerName], fldCustomerCode DESC" is accepted, while quotes, semicolons, dashes and
-    ''' parentheses are rejected.
+    ''' parameter. Only column names, each optionally followed by ASC or DESC and separated by
+    ''' commas, pass. So "[fldCustomerName], fldCustomerCode DESC" is accepted, while quotes,
+    ''' semicolons, dashes, parentheses and other words are rejected.
     ''' </summary>
     Private Shared Function ValidateCustomerOrderBy(ByVal strOrderBy As String) As String
-        ' The ^ and $ anchors test the whole string, so one bad character anywhere rejects it. A
+        ' The ^ and $ anchors test the whole string, so one bad word anywhere rejects it. A
         ' Nothing value is rejected here, and the caller's catch block wraps this exception again.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         Return strOrderBy

@@ -44,11 +44,11 @@ Partial Friend NotInheritable Class clsDbOPERATOR
                 strSQL &= " WHERE " & Join(alstClauses.ToArray(), " AND ")
             End If
 
-            ' Only word characters, square brackets, whitespace, commas and periods pass.
-            ' "[fldOperatorName] DESC, fldOperatorCode" is accepted, while text holding a
-            ' semicolon, quote, hyphen or parenthesis is rejected before it is joined into the
-            ' SQL.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            ' Only column names, each optionally followed by ASC or DESC and separated by commas,
+            ' pass. "[fldOperatorName] DESC, fldOperatorCode" is accepted, while text holding a
+            ' semicolon, quote, hyphen, parenthesis or other word is rejected before it is joined
+            ' into the SQL.
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class clsDbOPERATOR
 
             ' The sort text is checked after the WHERE clause is built but before the
             ' connection opens. A rejected clause costs no round trip.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsDbOPERATOR
         Try
             Dim strSQL As String
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -718,9 +718,9 @@ Partial Friend NotInheritable Class clsDbOPERATOR
         Try
             Dim strSQL As String
 
-            ' Only word characters, square brackets, whitespace, commas and periods pass. The
-            ' check runs before the text is joined into the SQL.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            ' Only column names, each optionally followed by ASC or DESC and separated by commas,
+            ' pass. The check runs before the text is joined into the SQL.
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 

@@ -983,14 +983,13 @@ Partial Friend NotInheritable Class clsDbSortie
     '''     Checks that an ORDER BY list holds only column names, separators and sort directions.
     ''' </summary>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern admits only word characters, square brackets, whitespace, commas and dots,
-        ' one or more of them. "[Nom_article1] DESC, Numero" and "Sortie.Numero ASC" pass.
-        ' Anything with a semicolon, dash, quote or parenthesis is rejected, so functions and
-        ' expressions cannot be used for sorting. An empty string fails because the pattern needs
-        ' at least one character. A Nothing argument makes Regex.IsMatch throw
-        ' ArgumentNullException. A string of only spaces passes the pattern and then fails on the
-        ' server as an empty ORDER BY.
-        If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+        ' The pattern admits only column names, each optionally followed by ASC or DESC and
+        ' separated by commas. "[Nom_article1] DESC, Numero" and "Sortie.Numero ASC" pass.
+        ' Anything with a semicolon, dash, quote, parenthesis or other word is rejected, so
+        ' functions, expressions and further statements cannot be used for sorting. An empty
+        ' string or one of only spaces fails because the pattern needs at least one column. A
+        ' Nothing argument makes Regex.IsMatch throw ArgumentNullException.
+        If Not Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' The text is returned exactly as given, with no change to case, brackets or spacing.

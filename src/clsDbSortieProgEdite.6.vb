@@ -51,13 +51,13 @@ Partial Friend NotInheritable Class clsDbSortieProgEdite
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsDtSortieProgEdite
         GetDataTableSort = Nothing
         Try
-            ' The sort text is pasted straight into the SQL, so it is first limited to letters,
-            ' digits, underscores, brackets, whitespace, commas and dots. "[Numero] DESC,
-            ' Nom_article2" passes; text with a quote, semicolon, dash or parenthesis is refused.
-            ' Empty text fails the "+" quantifier, and Nothing makes IsMatch throw. In every case
+            ' The sort text is pasted straight into the SQL, so it is first limited to column
+            ' names, each optionally followed by ASC or DESC and separated by commas. "[Numero]
+            ' DESC, Nom_article2" passes; text with a quote, semicolon, dash, parenthesis or other
+            ' word is refused. Empty text has no column, and Nothing makes IsMatch throw. In every case
             ' the error is caught below and rewrapped, so the caller gets an ApplicationException
             ' whose InnerException holds the reason.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
             Dim strSQL As String = _
                 "SELECT [Numero], " + _
                 "[Nom_article1], [Nom_article2], [Nom_article3], [Nom_article4], [Nom_article5], [Nom_article6], " + _
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsDbSortieProgEdite
                                         As clsDtSortieProgEdite
         GetDataTableSort = Nothing
         Try
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
             Dim lstWhere As New System.Collections.Generic.List(Of String)
             Dim strSQL As String = _
                 "SELECT [Numero], " + _
@@ -239,7 +239,7 @@ Partial Friend NotInheritable Class clsDbSortieProgEdite
                                             As clsDtSortieProgEdite
         GetDataTableLikeSort = Nothing
         Try
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
             Dim lstWhere As New System.Collections.Generic.List(Of String)
             Dim strSQL As String = _
                 "SELECT [Numero], " + _
@@ -325,7 +325,7 @@ Partial Friend NotInheritable Class clsDbSortieProgEdite
         GetDataTableSort = Nothing
         Try
             ' Validated before any SQL is built, so a rejected sort never reaches the server.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
             Dim strSQL As String = _
                 "SELECT [Numero], " + _
                 "[Nom_article1], [Nom_article2], [Nom_article3], [Nom_article4], [Nom_article5], [Nom_article6], " + _
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbSortieProgEdite
                                         As clsDsSortieProgEdite
         GetDataSetSort = Nothing
         Try
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
             Dim strSQL As String = _
                 "SELECT [Numero], " + _
                 "[Nom_article1], [Nom_article2], [Nom_article3], [Nom_article4], [Nom_article5], [Nom_article6], " + _
@@ -466,7 +466,7 @@ Partial Friend NotInheritable Class clsDbSortieProgEdite
                                       As clsDsSortieProgEdite
         GetDataSetSort = Nothing
         Try
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
             Dim lstWhere As New System.Collections.Generic.List(Of String)
             Dim strSQL As String = _
                 "SELECT [Numero], " + _
@@ -558,7 +558,7 @@ Partial Friend NotInheritable Class clsDbSortieProgEdite
                                           As clsDsSortieProgEdite
         GetDataSetLikeSort = Nothing
         Try
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
             Dim lstWhere As New System.Collections.Generic.List(Of String)
             Dim strSQL As String = _
                 "SELECT [Numero], " + _
