@@ -328,17 +328,17 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
          ByVal lngfldCustomerPoints As Nullable(Of System.Int64))
 
         ' This behaves like the key-returning overload, except that the caller supplies
-        ' fldCustomerID and no key is read back. If fldCustomerID is an identity column, SQL
+        ' fldCustomerID and no key is read back. fldCustomerID is an identity column, so SQL
         ' Server accepts an explicit value only while IDENTITY_INSERT is ON for CUSTOMER in
-        ' the session running the INSERT. This method opens its own connection, so a setting
-        ' made on another connection does not apply here. A value already present in a unique
-        ' key column fails the INSERT.
+        ' the session running the INSERT. This method opens its own connection, so the setting
+        ' is turned on and off in the same batch as the INSERT. A value already present in a
+        ' unique key column fails the INSERT.
         Try
 
             ' fldCustomerID is the first column here, and @fldCustomerID is the first
             ' placeholder. Any column added later must go into both lists at the same
             ' position.
-            Dim strsqlINSERT As String = "INSERT INTO [CUSTOMER] ([fldCustomerID], [fldCustomerCode], [fldCustomerName], " & _
+            Dim strsqlINSERT As String = "SET IDENTITY_INSERT [CUSTOMER] ON; INSERT INTO [CUSTOMER] ([fldCustomerID], [fldCustomerCode], [fldCustomerName], " & _
                 "[fldCustomerAddress], [fldCustomerCity], " & _
                 "[fldCustomerState], [fldCustomerPostcode], " & _
                 "[fldCustomerTel], [fldCustomerFax], " & _
@@ -353,7 +353,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
                 "@fldCustomerEmail, @fldCustomerWeb, " & _
                 "@fldCustomerABN, @fldCustomerContact1, " & _
                 "@fldCustomerContact2, @fldCustomerActive, " & _
-                "@fldCustomerPoints)"
+                "@fldCustomerPoints); SET IDENTITY_INSERT [CUSTOMER] OFF"
 
             ' The connection is owned and disposed by this method. Only the INSERT runs on it,
             ' since the caller already knows the key.

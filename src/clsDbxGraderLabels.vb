@@ -398,16 +398,17 @@ Friend NotInheritable Class clsDbxGraderLabels
   End Function
 
   ''' <summary>
-  ''' Inserts a row with a LabelID chosen by the caller. If LabelID is an identity column, SQL
-  ''' Server accepts an explicit value only while IDENTITY_INSERT is on for the table.
+  ''' Inserts a row with a LabelID chosen by the caller. LabelID is an identity column, and SQL
+  ''' Server accepts an explicit value only while IDENTITY_INSERT is on for the table, so it is
+  ''' turned on and off in the same batch as the INSERT.
   ''' </summary>
   Friend Shared Sub Insert(ByVal intLabelID As Integer, _
                            ByVal strLabelName As String, _
                            ByVal strLabelFilePath As String)
     Try
       Dim strInsertStmt As String = _
-            "INSERT INTO [xGraderLabels] ([LabelID], [LabelName], [LabelFilePath]) " & _
-            "VALUES (@LabelID, @LabelName, @LabelFilePath)"
+            "SET IDENTITY_INSERT [xGraderLabels] ON; INSERT INTO [xGraderLabels] ([LabelID], [LabelName], [LabelFilePath]) " & _
+            "VALUES (@LabelID, @LabelName, @LabelFilePath); SET IDENTITY_INSERT [xGraderLabels] OFF"
 
       Using scConnection As New SqlConnection(mdlDeclaration.g_strConnectionString)
         scConnection.Open()

@@ -100,8 +100,8 @@ Partial Friend NotInheritable Class clsDbxGraderPrinters
         ' This overload writes the key given by the caller instead of letting the table assign
         ' one, so nothing is read back. A key that already exists makes the insert fail, and the
         ' failure arrives wrapped as ApplicationException.
-        Const _strStatement As String = "INSERT INTO [xGraderPrinters] ([GraderPrinterID], [GraderPrinterNo], [GraderPrinterIPAddress], [LeftBayNo], [LeftBayProductCode], [LeftBayFieldID], [LeftBayGrowerID], [LeftBayVendorID], [LeftBayLotNo], [LeftBayLabelName], [RightBayNo], [RightBayProductCode], [RightBayFieldID], [RightBayGrowerID], [RightBayVendorID], [RightBayLotNo], [RightBayLabelName], [IsActive]) " & _
-                                         "VALUES (@GraderPrinterID, @GraderPrinterNo, @GraderPrinterIPAddress, @LeftBayNo, @LeftBayProductCode, @LeftBayFieldID, @LeftBayGrowerID, @LeftBayVendorID, @LeftBayLotNo, @LeftBayLabelName, @RightBayNo, @RightBayProductCode, @RightBayFieldID, @RightBayGrowerID, @RightBayVendorID, @RightBayLotNo, @RightBayLabelName, @IsActive)"
+        Const _strStatement As String = "SET IDENTITY_INSERT [xGraderPrinters] ON; INSERT INTO [xGraderPrinters] ([GraderPrinterID], [GraderPrinterNo], [GraderPrinterIPAddress], [LeftBayNo], [LeftBayProductCode], [LeftBayFieldID], [LeftBayGrowerID], [LeftBayVendorID], [LeftBayLotNo], [LeftBayLabelName], [RightBayNo], [RightBayProductCode], [RightBayFieldID], [RightBayGrowerID], [RightBayVendorID], [RightBayLotNo], [RightBayLabelName], [IsActive]) " & _
+                                         "VALUES (@GraderPrinterID, @GraderPrinterNo, @GraderPrinterIPAddress, @LeftBayNo, @LeftBayProductCode, @LeftBayFieldID, @LeftBayGrowerID, @LeftBayVendorID, @LeftBayLotNo, @LeftBayLabelName, @RightBayNo, @RightBayProductCode, @RightBayFieldID, @RightBayGrowerID, @RightBayVendorID, @RightBayLotNo, @RightBayLabelName, @IsActive); SET IDENTITY_INSERT [xGraderPrinters] OFF"
 
         Try
             ' Each call uses its own new connection, which the Using block closes even when the
