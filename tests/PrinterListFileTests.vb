@@ -28,7 +28,10 @@ Public Class PrinterListFileTests
     End Sub
 
     <Fact>
-    Public Sub SplitOfTextWithNoBreakCharacterStillEnds()
-        Assert.Equal(51, clsMethods.SplitStringToRowsArray("ABCDEFGHIJKLMNOPQRSTUVWXYZ", 23).Length)
+    Public Sub SplitCutsTextWithNoBreakCharacterAtTheLimit()
+        Dim rows = clsMethods.SplitStringToRowsArray("ABCDEFGHIJKLMNOPQRSTUVWXYZ", 23)
+
+        Assert.Equal(51, rows.Length)
+        Assert.Equal({"ABCDEFGHIJKLMNOPQRSTUVW", "XYZ", Nothing}, rows.Take(3).ToArray())
     End Sub
 End Class

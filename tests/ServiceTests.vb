@@ -30,13 +30,27 @@ Public Class ServiceTests
             HoldTimer()
         End Sub
 
-        Public Sub Tick()
+        Public Sub Tick(Optional blnHold As Boolean = True)
             GetType(GraderWinService).GetMethod("m_Timer_Elapsed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Me, New Object() {Nothing, Nothing})
-            HoldTimer()
+            If blnHold Then HoldTimer()
         End Sub
 
+        Public ReadOnly Property Timer As Timers.Timer
+            Get
+                Return CType(GetType(GraderWinService).GetProperty("m_Timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Me), Timers.Timer)
+            End Get
+        End Property
+
         Private Sub HoldTimer()
-            CType(GetType(GraderWinService).GetProperty("m_Timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Me), Timers.Timer).Enabled = False
+            Timer.Enabled = False
+        End Sub
+
+        Public Sub StopService()
+            OnStop()
+        End Sub
+
+        Public Sub StartService()
+            OnStart(New String() {})
         End Sub
 
         Public Function Log() As String
@@ -82,6 +96,16 @@ Public Class ServiceTests
                 Dim abReply() As Byte = udp.Receive(ep)
                 Assert.Equal(8, abReply.Length)
                 Assert.InRange(New DateTime(BitConverter.ToInt64(abReply, 0)), DateTime.UtcNow.AddSeconds(-5), DateTime.UtcNow)
+
+                ' A tick during the stop leaves the timer off; a start after the stop turns it on
+                ' and the time server answers again.
+                svc.StopService()
+                svc.Tick(False)
+                Assert.False(svc.Timer.Enabled)
+                svc.StartService()
+                Assert.True(svc.Timer.Enabled)
+                udp.Send(New Byte() {1}, 1, "127.0.0.1", g_AppSettings.TimeServerPort)
+                Assert.Equal(8, udp.Receive(ep).Length)
             End Using
         End Using
     End Sub
@@ -133,8 +157,9 @@ Public Class ServiceTests
         TestDatabase.Start()
         Dim lngBatchID As Long = clsDbBatch.Insert(50, DateTime.Now, "50", "", False, 0, 0, 0, False, 0, 0, 0, True, 1, 0)
         Dim dPackedOn As New DateTime(2025, 12, 15, 8, 0, 0)
-        ' Existing batch; new batch; an operator code too big for the TRANSACTION row; retries used up.
-        For Each aobjRow In {New Object() {50L, 2001L, 1, 0S}, New Object() {60L, 2002L, 1, 0S}, New Object() {50L, 2003L, 70000, 2S}, New Object() {50L, 2004L, 1, 5S}}
+        ' Existing batch; the same transaction again; new batch; an operator code too big for the
+        ' TRANSACTION row; retries used up.
+        For Each aobjRow In {New Object() {50L, 2001L, 1, 0S}, New Object() {50L, 2001L, 1, 0S}, New Object() {60L, 2002L, 1, 0S}, New Object() {50L, 2003L, 70000, 2S}, New Object() {50L, 2004L, 1, 5S}}
             clsDbxGraderPendingTransactions.Insert(CLng(aobjRow(0)), CLng(aobjRow(1)), "P1", "G1", "GR1", "F1", "LOT1", CInt(aobjRow(2)), dPackedOn, 10, dPackedOn.AddDays(10), "PC1", "", False, CShort(aobjRow(3)), Nothing, Nothing, DateTime.Now)
         Next
         Using svc As New Service()
@@ -146,19 +171,19 @@ Public Class ServiceTests
         Assert.Equal({2001L, lngBatchID}, {CLng(dtTransactions.Rows(0)(0)), CLng(dtTransactions.Rows(0)(1))})
         Assert.Equal({2002L, 60L}, {CLng(dtTransactions.Rows(1)(0)), CLng(dtTransactions.Rows(1)(2))})
         Dim dtPending As DataTable = TestDatabase.Query("PCS_DBC1", "SELECT LabelTransactionNo, IsProcessed, NoOfRetries, DateProcessed, DateFailed FROM xGraderPendingTransactions ORDER BY LabelTransactionNo")
-        Assert.Equal({True, True, False, False}, dtPending.Rows.Cast(Of DataRow).Select(Function(r) CBool(r("IsProcessed"))).ToArray())
-        Assert.Equal({0, 0, 3, 5}, dtPending.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("NoOfRetries"))).ToArray())
-        Assert.Equal({False, False, True, True}, dtPending.Rows.Cast(Of DataRow).Select(Function(r) IsDBNull(r("DateProcessed"))).ToArray())
-        Assert.Equal({True, True, False, True}, dtPending.Rows.Cast(Of DataRow).Select(Function(r) IsDBNull(r("DateFailed"))).ToArray())
+        Assert.Equal({True, True, True, False, False}, dtPending.Rows.Cast(Of DataRow).Select(Function(r) CBool(r("IsProcessed"))).ToArray())
+        Assert.Equal({0, 0, 0, 3, 5}, dtPending.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("NoOfRetries"))).ToArray())
+        Assert.Equal({False, False, False, True, True}, dtPending.Rows.Cast(Of DataRow).Select(Function(r) IsDBNull(r("DateProcessed"))).ToArray())
+        Assert.Equal({True, True, True, False, True}, dtPending.Rows.Cast(Of DataRow).Select(Function(r) IsDBNull(r("DateFailed"))).ToArray())
     End Sub
 
     <Fact>
     Public Sub TimerTickRunsAPassOnlyWhenTheIntervalOrTheScheduleIsDue()
         TestDatabase.Start()
         Dim ciOld As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-        ' LastSynced is written "dd/MM/yyyy hh:mm:ss tt" and read back with DateTime.Parse, which
-        ' takes it day first in en-AU (tt is AM/PM there).
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-AU")
+        ' LastSynced is written "dd/MM/yyyy hh:mm:ss tt" and read back in that form, also where
+        ' the culture puts the month first.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
         Try
             Dim Ran = Function(svc As Service, dLastSynced As DateTime) As Boolean
                           Dim strBefore As String = dLastSynced.ToString("dd/MM/yyyy hh:mm:ss tt")
@@ -173,6 +198,7 @@ Public Class ServiceTests
             Using svc As New Service(clsSettings.SyncScheduleType.Interval, 60)
                 Assert.False(Ran(svc, DateTime.Now.AddMinutes(-30)))
                 Assert.True(Ran(svc, DateTime.Now.AddMinutes(-61)))
+                Assert.True(Ran(svc, New DateTime(2025, 1, 25, 8, 0, 0)))
             End Using
 
             If DateTime.Now.Second > 50 Then Threading.Thread.Sleep((61 - DateTime.Now.Second) * 1000)
