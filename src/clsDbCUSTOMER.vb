@@ -67,9 +67,9 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
         ' lngKey is declared outside the Try so the Return after End Try can use it.
         Dim lngKey As Long
         ' The method opens its own connection from g_strConnectionString, runs the INSERT and
-        ' the identity SELECT on that one connection, then closes it. The two statements are
-        ' not wrapped in a transaction. If the SELECT fails, the row stays inserted while the
-        ' caller only receives an exception.
+        ' the identity SELECT as one batch on that connection, then closes it. The two
+        ' statements are not wrapped in a transaction. If the SELECT fails, the row stays
+        ' inserted while the caller only receives an exception.
         Try
 
             ' The column list and the VALUES list are matched by position. A new column must
@@ -91,15 +91,13 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
                 "@fldCustomerEmail, @fldCustomerWeb, " & _
                 "@fldCustomerABN, @fldCustomerContact1, " & _
                 "@fldCustomerContact2, @fldCustomerActive, " & _
-                "@fldCustomerPoints)"
+                "@fldCustomerPoints); SELECT SCOPE_IDENTITY()"
 
             ' The Using block disposes the connection, and so closes it, even when an
             ' exception skips the explicit Close further down.
             Using cnn As _
                 New SqlClient.SqlConnection(g_strConnectionString)
-                ' The connection is opened once and shared by both commands. The INSERT
-                ' command is disposed before the SELECT, but the connection and its session
-                ' stay open, which the identity read depends on.
+                ' The connection is opened once for the batch.
                 cnn.Open()
 
                 Using cmd As _
@@ -218,25 +216,14 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
                             SqlDbType.BigInt).Value = lngfldCustomerPoints
                     End If
 
-                    ' The affected row count is ignored. A failing INSERT raises a
-                    ' SqlException rather than returning 0, and the Catch below handles it.
-                    cmd.ExecuteNonQuery()
-
-                End Using
-
-                ' SELECT @@Identity is scoped to the session, so it has to run on the same
-                ' open connection as the INSERT and after it. A second connection would be a
-                ' different session and return NULL or an unrelated value. @@Identity reports
-                ' the last identity value generated in this session on any table, not only
-                ' CUSTOMER.
-                Using cmd As _
-                    New SqlClient.SqlCommand("SELECT @@Identity", cnn)
-
-                    ' @@Identity comes back as a numeric value, boxed as Decimal, and CType
-                    ' converts it to Int64. For example, an identity of 1042 arrives as 1042D
-                    ' and is returned as 1042. If the session generated no identity, the
-                    ' result is DBNull and the cast throws InvalidCastException, which
-                    ' surfaces as the ApplicationException below.
+                    ' A failing INSERT raises a SqlException, and the Catch below handles it.
+                    ' SCOPE_IDENTITY() runs in the same batch as the INSERT, so it reports the
+                    ' key of this CUSTOMER row and not one made by a trigger on another table.
+                    ' It comes back as a numeric value, boxed as Decimal, and CType converts it
+                    ' to Int64. For example, an identity of 1042 arrives as 1042D and is
+                    ' returned as 1042. If no identity was generated, the result is DBNull and
+                    ' the cast throws InvalidCastException, which surfaces as the
+                    ' ApplicationException below.
                     lngKey = CType(cmd.ExecuteScalar(), System.Int64)
 
                 End Using
@@ -593,7 +580,7 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
                 "@fldCustomerEmail, @fldCustomerWeb, " & _
                 "@fldCustomerABN, @fldCustomerContact1, " & _
                 "@fldCustomerContact2, @fldCustomerActive, " & _
-                "@fldCustomerPoints)"
+                "@fldCustomerPoints); SELECT SCOPE_IDENTITY()"
 
             ' No Transaction is assigned to this command. If the caller has begun a
             ' SqlTransaction on scConnection, SqlClient refuses to run a command that is not
@@ -705,21 +692,11 @@ Partial Friend NotInheritable Class clsDbCUSTOMER
                         SqlDbType.BigInt).Value = lngfldCustomerPoints
                 End If
 
-                ' The INSERT must complete before the identity SELECT. Its failure skips the
-                ' SELECT and goes straight to the Catch clauses.
-                cmd.ExecuteNonQuery()
-
-            End Using
-
-            ' This runs on scConnection for the same session reason as the INSERT. @@Identity
-            ' reflects the last statement in that session, so no other command may run on
-            ' scConnection between the INSERT above and this SELECT.
-            Using cmd As _
-                New SqlClient.SqlCommand("SELECT @@Identity", scConnection)
-
-                ' The numeric result is converted to Int64 as in the own-connection overload,
-                ' so identity 1042 is returned as 1042. A DBNull result fails the cast and is
-                ' rethrown as ApplicationException.
+                ' The identity SELECT runs in the same batch, after the INSERT. The INSERT's
+                ' failure skips it and goes straight to the Catch clauses. The numeric result
+                ' is converted to Int64 as in the own-connection overload, so identity 1042 is
+                ' returned as 1042. A DBNull result fails the cast and is rethrown as
+                ' ApplicationException.
                 lngKey = CType(cmd.ExecuteScalar(), System.Int64)
 
             End Using
