@@ -176,6 +176,7 @@ Public Class frmPrinterAddEdit
                     Me.lblPleaseWait.Visible = False
                 End If
             Catch ex As Exception
+                Me.lblPleaseWait.Visible = False
                 clsMethods.ShowMessage(ex.Message, "Error", False)
             Finally
                 Application.DoEvents()
