@@ -71,7 +71,7 @@ Public Class GraderWinService
     Private m_tsTimeServer As clsTimeServer
 
     Private WithEvents m_Timer As System.Timers.Timer
-    Private m_blnServiceIsStopping As Object = False
+    Private m_blnServiceIsStopping As Boolean = False
     ''' <summary>
     ''' Starts the service
     ''' </summary>
@@ -295,8 +295,8 @@ Public Class GraderWinService
 
     Private Sub ProcessPendingTransactions()
         Try
-            ' At most 5 pending rows are handled per pass. The rest wait for later passes.
-            Dim intNoOfTransactions As Integer = 5
+            ' Rows that have failed 5 times or more are not fetched again.
+            Dim intMaxRetries As Integer = 5
             Dim strBatchNo As String = ""
             Dim strTransactionID As String = ""
             Dim strProductCode As String = ""
@@ -310,7 +310,7 @@ Public Class GraderWinService
             Dim strLotNo As String = ""
             Dim strTransactionPC As String = ""
             Dim gGraderTransactionID As Guid
-            Dim dtbPendingTransactions As DataTable = clsDbxGraderPendingTransactions.GetPendingTransactions(intNoOfTransactions)
+            Dim dtbPendingTransactions As DataTable = clsDbxGraderPendingTransactions.GetPendingTransactions(intMaxRetries)
             For Each drPendingTransaction As DataRow In dtbPendingTransactions.Rows
                 If m_blnServiceIsStopping Then
                     Exit For
@@ -409,7 +409,7 @@ Public Class GraderWinService
         Catch ex As Exception
             m_Logging.WriteEvent("m_Timer_Elapsed. " & ex.Message, EventLogEntryType.Error)
         Finally
-            Me.m_Timer.Enabled = Not CBool(m_blnServiceIsStopping)
+            Me.m_Timer.Enabled = Not m_blnServiceIsStopping
         End Try
     End Sub
 
