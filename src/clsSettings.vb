@@ -53,66 +53,50 @@ Public Class clsSettings
     ''' caller can tell whether the file was written.
     ''' </summary>
     Public Sub SaveSettings()
-        Try
-            Dim f As New System.IO.FileInfo(SettingsFile)
-            If Not f.Directory.Exists Then f.Directory.Create()
+        Dim f As New System.IO.FileInfo(SettingsFile)
+        If Not f.Directory.Exists Then f.Directory.Create()
 
-            Using fs As New System.IO.FileStream(f.FullName, IO.FileMode.Create)
-                Dim xSer As New Xml.Serialization.XmlSerializer(GetType(clsSettings))
-                xSer.Serialize(fs, Me)
-                fs.Flush()
-                fs.Close()
-            End Using
-        Catch ex As Exception
-            Throw
-        End Try
+        Using fs As New System.IO.FileStream(f.FullName, IO.FileMode.Create)
+            Dim xSer As New Xml.Serialization.XmlSerializer(GetType(clsSettings))
+            xSer.Serialize(fs, Me)
+            fs.Flush()
+            fs.Close()
+        End Using
     End Sub
     Public Shared Sub SaveSettings(ByVal objSettings As clsSettings)
-        Try
-            Dim f As New System.IO.FileInfo(SettingsFile)
-            If Not f.Directory.Exists Then f.Directory.Create()
+        Dim f As New System.IO.FileInfo(SettingsFile)
+        If Not f.Directory.Exists Then f.Directory.Create()
 
-            Using fs As New System.IO.FileStream(f.FullName, IO.FileMode.Create)
-                Dim xSer As New Xml.Serialization.XmlSerializer(GetType(clsSettings))
-                xSer.Serialize(fs, objSettings)
-                fs.Flush()
-                fs.Close()
-            End Using
-        Catch ex As Exception
-            Throw
-        End Try
+        Using fs As New System.IO.FileStream(f.FullName, IO.FileMode.Create)
+            Dim xSer As New Xml.Serialization.XmlSerializer(GetType(clsSettings))
+            xSer.Serialize(fs, objSettings)
+            fs.Flush()
+            fs.Close()
+        End Using
     End Sub
 
 
     Public Sub SaveSettings(ByVal strPath As String)
-        Try
-            Dim f As New System.IO.FileInfo(strPath)
-            If Not f.Directory.Exists Then f.Directory.Create()
+        Dim f As New System.IO.FileInfo(strPath)
+        If Not f.Directory.Exists Then f.Directory.Create()
 
-            Using fs As New System.IO.FileStream(f.FullName, IO.FileMode.Create)
-                Dim xSer As New Xml.Serialization.XmlSerializer(GetType(clsSettings))
-                xSer.Serialize(fs, Me)
-                fs.Flush()
-                fs.Close()
-            End Using
-        Catch ex As Exception
-            Throw
-        End Try
+        Using fs As New System.IO.FileStream(f.FullName, IO.FileMode.Create)
+            Dim xSer As New Xml.Serialization.XmlSerializer(GetType(clsSettings))
+            xSer.Serialize(fs, Me)
+            fs.Flush()
+            fs.Close()
+        End Using
     End Sub
     Public Shared Sub SaveSettings(ByVal objSettings As clsSettings, ByVal strPath As String)
-        Try
-            Dim f As New System.IO.FileInfo(strPath)
-            If Not f.Directory.Exists Then f.Directory.Create()
+        Dim f As New System.IO.FileInfo(strPath)
+        If Not f.Directory.Exists Then f.Directory.Create()
 
-            Using fs As New System.IO.FileStream(f.FullName, IO.FileMode.Create)
-                Dim xSer As New Xml.Serialization.XmlSerializer(GetType(clsSettings))
-                xSer.Serialize(fs, objSettings)
-                fs.Flush()
-                fs.Close()
-            End Using
-        Catch ex As Exception
-            Throw
-        End Try
+        Using fs As New System.IO.FileStream(f.FullName, IO.FileMode.Create)
+            Dim xSer As New Xml.Serialization.XmlSerializer(GetType(clsSettings))
+            xSer.Serialize(fs, objSettings)
+            fs.Flush()
+            fs.Close()
+        End Using
     End Sub
 
     ''' <summary>
