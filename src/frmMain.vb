@@ -171,6 +171,16 @@ Public Class frmMain
             ' Rebuilds the printer views so they show the product codes just pulled.
             LoadPrinterData()
 
+            ' A worker that threw ends here too, with its exception in e.Error. The message is
+            ' shown before the waiting form closes: under Mono, a waiting form closed before it
+            ' has finished showing leaves its ShowDialog waiting.
+            If e.Error IsNot Nothing Then
+                clsMethods.ShowMessage(e.Error.Message, "Error", False)
+                m_frmWatingStatus.Close()
+                m_frmWatingStatus.Dispose()
+                Return
+            End If
+
             m_frmWatingStatus.progressBar.Value = 100
             m_frmWatingStatus.lblStatus.Text = "Completed!"
             Application.DoEvents()
@@ -267,6 +277,14 @@ Public Class frmMain
 
     Private Sub bgWorkerSendToPrinter_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bgWorkerSendToPrinter.RunWorkerCompleted
         If m_frmWatingStatus IsNot Nothing Then
+            ' Reading the printer or operator table throws outside the per-printer Try, and
+            ' ends here with its exception in e.Error.
+            If e.Error IsNot Nothing Then
+                clsMethods.ShowMessage(e.Error.Message, "Error", False)
+                m_frmWatingStatus.Close()
+                m_frmWatingStatus.Dispose()
+                Return
+            End If
             m_frmWatingStatus.progressBar.Value = 100
             m_frmWatingStatus.lblStatus.Text = "Completed!"
             Application.DoEvents()

@@ -234,6 +234,12 @@ Public Class ServiceTests
             frm.Show()
             Assert.Equal(4, RefusalsDuring(Sub() frm.btnSendDataList.PerformClick()))
             Assert.True(frm.Enabled)
+
+            ' A printer table that can't be read is shown as an error, not as completed.
+            TestDatabase.Query("PCS_DBC1", "DROP TABLE [xGraderPrinters]")
+            frm.btnSendDataList.PerformClick()
+            Assert.StartsWith("clsDbxGraderPrinters.GetGraderPrinters: Error retrieving data", ans.Messages.Last())
+            Assert.True(frm.Enabled)
         End Using
     End Sub
 

@@ -115,6 +115,12 @@ Public Class WindowsTests
             frm.btnPullDataFromGraderMachine.PerformClick()
             Assert.Equal("APPLE", frm.panPrinter.Controls.OfType(Of ucGraderPrinter).First().lblLeftGraderProductCode.Text)
             Assert.True(frm.Enabled)
+
+            ' A grader table that can't be read is shown as an error, not as completed.
+            TestDatabase.Query("ArticleSortie", "DROP TABLE [Sortie]")
+            frm.btnPullDataFromGraderMachine.PerformClick()
+            Assert.StartsWith("clsDbSortie.GetGraders: Error retrieving data", ans.Messages.Last())
+            Assert.True(frm.Enabled)
         End Using
         Dim dt As DataTable = TestDatabase.Query("PCS_DBC1", "SELECT [LeftBayProductCode], [RightBayProductCode] FROM [xGraderPrinters] ORDER BY [GraderPrinterNo]")
         Assert.Equal({"APPLE", "PEAR", "OLD", "APPLE"}, dt.Rows.Cast(Of DataRow).SelectMany(Function(r) r.ItemArray).Select(Function(o) o.ToString()))
