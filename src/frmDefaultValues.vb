@@ -204,10 +204,11 @@ Public Class frmDefaultValues
 
     Private Sub bgWorkerSendToPrinter_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bgWorkerSendToPrinter.RunWorkerCompleted
         If Not m_frmWatingStatus Is Nothing Then
+            ' The message comes before the waiting form closes, as in frmMain.
             If e.Error IsNot Nothing Then
+                clsMethods.ShowMessage(e.Error.Message, "Error", False)
                 m_frmWatingStatus.Close()
                 m_frmWatingStatus.Dispose()
-                clsMethods.ShowMessage(e.Error.Message, "Error", False)
                 Return
             End If
             m_frmWatingStatus.progressBar.Value = 100

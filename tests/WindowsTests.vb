@@ -145,6 +145,13 @@ Public Class WindowsTests
                 frm.btnSend.PerformClick()
                 Assert.Equal(DialogResult.OK, frm.DialogResult)
             End Using
+            ' A product table that can't be read fails the send at once; the error is shown.
+            TestDatabase.Query("PCS_DBC1", "DROP TABLE [PRODUCT]")
+            Using ans = ModalAnswerer.Answering(True), frm As New frmDefaultValues()
+                frm.Show()
+                frm.btnSend.PerformClick()
+                Assert.StartsWith("clsDbPRODUCT.GetProductForSendingData: Error retrieving data", ans.Messages.Last())
+            End Using
         Finally
             Console.SetOut(twConsole)
         End Try
