@@ -207,7 +207,7 @@ Public Class clsMethods
     End Sub
 
     ''' <summary>
-    ''' A failed connect or directory change throws. A failed unlock or PutFile only writes to the
+    ''' A failed connect, directory change or PutFile throws. A failed unlock only writes to the
     ''' console and returns, so the caller sees no error.
     ''' </summary>
     Public Shared Sub FtpFileUpload(strSrcFilePath As String, strDestinationFolderPath As String, strDestinationFileName As String, strHostName As String, objNetworkCredential As NetworkCredential)
@@ -245,7 +245,7 @@ Public Class clsMethods
             unlocked = ftp.PutFile(strSrcFilePath, remoteFilePath)
             If unlocked = False Then
                 Console.WriteLine(ftp.LastErrorText)
-                Return
+                Throw New Exception("FTP Upload error: " & ftp.LastErrorText)
             End If
         Catch ex As Exception
             Throw ex
