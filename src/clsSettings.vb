@@ -46,6 +46,11 @@ Public Class clsSettings
 
     Public TimeServerPort As Integer = 9999
 
+    ''' <summary>
+    ''' The password that opens General Settings; a site sets its own in the settings file.
+    ''' </summary>
+    Public AdminPassword As String = "92270088"
+
 
 
     ''' <summary>

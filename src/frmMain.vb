@@ -337,7 +337,7 @@ Public Class frmMain
                 ' The keypad value is trimmed, so leading or trailing spaces don't make the
                 ' comparison fail.
                 Dim key As String = frmAdminKeyPad.Value.ToString.Trim
-                If key = "92270088" Then
+                If key = g_AppSettings.AdminPassword Then
                     Using frmSetting As New frmSettings()
                         frmSetting.ShowDialog()
                     End Using

@@ -215,6 +215,14 @@ Public Class WindowsTests
             Assert.Equal({"Invalid Admin Password!", "Saved Successfully!"}, ans.Messages)
             Assert.Equal(4321, g_AppSettings.TimeServerPort)
             Assert.Equal("55", g_AppSettings.DefaultVendorID)
+
+            ' A site's own password from the settings file replaces the built-in one.
+            g_AppSettings.AdminPassword = "13579"
+            frmM.btnGeneralSetting.PerformClick()
+            Assert.Equal("Invalid Admin Password!", ans.Messages.Last())
+            strPassword = "13579"
+            frmM.btnGeneralSetting.PerformClick()
+            Assert.Equal("Saved Successfully!", ans.Messages.Last())
         End Using
     End Sub
 
