@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsDbSortieProgEdite
     ''' <summary>
     ''' Obtient un DataRow du type clsDrSortieProgEdite
     ''' </summary>
-    ''' <param name="scConnection">Doit passer une connexion SQLTransaction</param>
+    ''' <param name="scConnection">Une connexion sans transaction en cours (avec une SqlTransaction, utiliser la surcharge qui prend stTransaction)</param>
     ''' <returns>Un <b>DataRow</b> du type <b>clsDrSortieProgEdite</b></returns>
     ''' <remarks>Les enregistrements sont obtenus en utilisant une connexion passee en parametre</remarks>
     Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection) As clsDrSortieProgEdite
@@ -659,7 +659,7 @@ Partial Friend NotInheritable Class clsDbSortieProgEdite
     ''' <summary>
     ''' Obtient un DataRow du type clsDrSortieProgEdite
     ''' </summary>
-    ''' <param name="scConnection">Doit passer une connexion SQLTransaction</param>
+    ''' <param name="scConnection">Une connexion sans transaction en cours (avec une SqlTransaction, utiliser la surcharge qui prend stTransaction)</param>
     ''' <returns>Un <b>DataRow</b> du type <b>clsDrSortieProgEdite</b></returns>
     ''' <remarks>Les enregistrements sont obtenus en utilisant une connexion et des parametres passes en parametres</remarks>
     Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrSortieProgEdite
@@ -728,7 +728,7 @@ Partial Friend NotInheritable Class clsDbSortieProgEdite
     ''' <summary>
     ''' Obtient un DataRow du type clsDrSortieProgEdite
     ''' </summary>
-    ''' <param name="scConnection">Doit passer une connexion SQLTransaction</param>
+    ''' <param name="scConnection">Une connexion sans transaction en cours (avec une SqlTransaction, utiliser la surcharge qui prend stTransaction)</param>
     ''' <returns>Un <b>DataRow</b> du type <b>clsDrSortieProgEdite</b></returns>
     ''' <remarks>Les enregistrements sont obtenus en utilisant une connexion et des parametres passes en parametres</remarks>
     Friend Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrSortieProgEdite
@@ -801,7 +801,7 @@ Partial Friend NotInheritable Class clsDbSortieProgEdite
     ''' <summary>
     ''' Obtient un DataRow du type clsDrSortieProgEdite
     ''' </summary>
-    ''' <param name="scConnection">Doit passer une connexion SQLTransaction</param>
+    ''' <param name="scConnection">Une connexion sans transaction en cours (avec une SqlTransaction, utiliser la surcharge qui prend stTransaction)</param>
     ''' <param name="intNumero">Donnee d'origine: @Numero</param>
     ''' <returns>Un <b>DataRow</b> du type <b>clsDrSortieProgEdite</b></returns>
     ''' <remarks>Les enregistrements sont obtenus en utilisant une connexion passee en parametre</remarks>
